@@ -1,0 +1,438 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmByJobsReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim Appearance1 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance25 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance26 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance4 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance5 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance6 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance7 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance8 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance9 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance23 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance14 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance13 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance15 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance10 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance11 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance12 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance16 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance18 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance17 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance21 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance20 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance22 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance19 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance24 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim UltraExplorerBarGroup1 As Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarGroup = New Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarGroup
+        Dim UltraExplorerBarItem1 As Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarItem = New Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarItem
+        Dim Appearance3 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmByJobsReport))
+        Dim UltraExplorerBarItem2 As Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarItem = New Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarItem
+        Dim Appearance27 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim UltraExplorerBarItem3 As Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarItem = New Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarItem
+        Dim Appearance2 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Me.SplitContainer1 = New System.Windows.Forms.SplitContainer
+        Me.SplitContainer2 = New System.Windows.Forms.SplitContainer
+        Me.cmbJobType = New Infragistics.Win.UltraWinGrid.UltraCombo
+        Me.dtTo = New System.Windows.Forms.DateTimePicker
+        Me.UltraLabel4 = New Infragistics.Win.Misc.UltraLabel
+        Me.UltraLabel3 = New Infragistics.Win.Misc.UltraLabel
+        Me.dtFrom = New System.Windows.Forms.DateTimePicker
+        Me.UltraLabel2 = New Infragistics.Win.Misc.UltraLabel
+        Me.chkViewHrMin = New Infragistics.Win.UltraWinEditors.UltraCheckEditor
+        Me.btnSearch = New Infragistics.Win.Misc.UltraButton
+        Me.txtName = New Infragistics.Win.UltraWinEditors.UltraTextEditor
+        Me.UltraLabel1 = New Infragistics.Win.Misc.UltraLabel
+        Me.UcGridNavigation921 = New ucGridNavigation92.ucGridNavigation92
+        Me.dg = New Infragistics.Win.UltraWinGrid.UltraGrid
+        Me.UltraExplorerBar1 = New Infragistics.Win.UltraWinExplorerBar.UltraExplorerBar
+        Me.UltraGridPrintDocument1 = New Infragistics.Win.UltraWinGrid.UltraGridPrintDocument(Me.components)
+        Me.UltraPrintPreviewDialog1 = New Infragistics.Win.Printing.UltraPrintPreviewDialog(Me.components)
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog
+        Me.UltraGridExcelExporter1 = New Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter(Me.components)
+        Me.SplitContainer1.Panel1.SuspendLayout()
+        Me.SplitContainer1.Panel2.SuspendLayout()
+        Me.SplitContainer1.SuspendLayout()
+        Me.SplitContainer2.Panel1.SuspendLayout()
+        Me.SplitContainer2.Panel2.SuspendLayout()
+        Me.SplitContainer2.SuspendLayout()
+        CType(Me.cmbJobType, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.chkViewHrMin, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtName, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dg, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.UltraExplorerBar1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'SplitContainer1
+        '
+        Me.SplitContainer1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.SplitContainer1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainer1.Location = New System.Drawing.Point(0, 0)
+        Me.SplitContainer1.Name = "SplitContainer1"
+        '
+        'SplitContainer1.Panel1
+        '
+        Me.SplitContainer1.Panel1.Controls.Add(Me.SplitContainer2)
+        '
+        'SplitContainer1.Panel2
+        '
+        Me.SplitContainer1.Panel2.Controls.Add(Me.UltraExplorerBar1)
+        Me.SplitContainer1.Size = New System.Drawing.Size(1096, 600)
+        Me.SplitContainer1.SplitterDistance = 872
+        Me.SplitContainer1.TabIndex = 0
+        '
+        'SplitContainer2
+        '
+        Me.SplitContainer2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.SplitContainer2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.SplitContainer2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SplitContainer2.Location = New System.Drawing.Point(0, 0)
+        Me.SplitContainer2.Name = "SplitContainer2"
+        Me.SplitContainer2.Orientation = System.Windows.Forms.Orientation.Horizontal
+        '
+        'SplitContainer2.Panel1
+        '
+        Me.SplitContainer2.Panel1.Controls.Add(Me.cmbJobType)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.dtTo)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.UltraLabel4)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.UltraLabel3)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.dtFrom)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.UltraLabel2)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.chkViewHrMin)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.btnSearch)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.txtName)
+        Me.SplitContainer2.Panel1.Controls.Add(Me.UltraLabel1)
+        '
+        'SplitContainer2.Panel2
+        '
+        Me.SplitContainer2.Panel2.Controls.Add(Me.UcGridNavigation921)
+        Me.SplitContainer2.Panel2.Controls.Add(Me.dg)
+        Me.SplitContainer2.Size = New System.Drawing.Size(872, 600)
+        Me.SplitContainer2.SplitterDistance = 80
+        Me.SplitContainer2.TabIndex = 0
+        '
+        'cmbJobType
+        '
+        Me.cmbJobType.CheckedListSettings.CheckStateMember = ""
+        Appearance1.BackColor = System.Drawing.SystemColors.Window
+        Appearance1.BorderColor = System.Drawing.SystemColors.InactiveCaption
+        Me.cmbJobType.DisplayLayout.Appearance = Appearance1
+        Me.cmbJobType.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+        Me.cmbJobType.DisplayLayout.CaptionVisible = Infragistics.Win.DefaultableBoolean.[False]
+        Appearance25.BackColor = System.Drawing.SystemColors.ActiveBorder
+        Appearance25.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Appearance25.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
+        Appearance25.BorderColor = System.Drawing.SystemColors.Window
+        Me.cmbJobType.DisplayLayout.GroupByBox.Appearance = Appearance25
+        Appearance26.ForeColor = System.Drawing.SystemColors.GrayText
+        Me.cmbJobType.DisplayLayout.GroupByBox.BandLabelAppearance = Appearance26
+        Me.cmbJobType.DisplayLayout.GroupByBox.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+        Appearance4.BackColor = System.Drawing.SystemColors.ControlLightLight
+        Appearance4.BackColor2 = System.Drawing.SystemColors.Control
+        Appearance4.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+        Appearance4.ForeColor = System.Drawing.SystemColors.GrayText
+        Me.cmbJobType.DisplayLayout.GroupByBox.PromptAppearance = Appearance4
+        Me.cmbJobType.DisplayLayout.MaxColScrollRegions = 1
+        Me.cmbJobType.DisplayLayout.MaxRowScrollRegions = 1
+        Appearance5.BackColor = System.Drawing.SystemColors.Window
+        Appearance5.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.cmbJobType.DisplayLayout.Override.ActiveCellAppearance = Appearance5
+        Appearance6.BackColor = System.Drawing.SystemColors.Highlight
+        Appearance6.ForeColor = System.Drawing.SystemColors.HighlightText
+        Me.cmbJobType.DisplayLayout.Override.ActiveRowAppearance = Appearance6
+        Me.cmbJobType.DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Dotted
+        Me.cmbJobType.DisplayLayout.Override.BorderStyleRow = Infragistics.Win.UIElementBorderStyle.Dotted
+        Appearance7.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbJobType.DisplayLayout.Override.CardAreaAppearance = Appearance7
+        Appearance8.BorderColor = System.Drawing.Color.Silver
+        Appearance8.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
+        Me.cmbJobType.DisplayLayout.Override.CellAppearance = Appearance8
+        Me.cmbJobType.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+        Me.cmbJobType.DisplayLayout.Override.CellPadding = 0
+        Appearance9.BackColor = System.Drawing.SystemColors.Control
+        Appearance9.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Appearance9.BackGradientAlignment = Infragistics.Win.GradientAlignment.Element
+        Appearance9.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+        Appearance9.BorderColor = System.Drawing.SystemColors.Window
+        Me.cmbJobType.DisplayLayout.Override.GroupByRowAppearance = Appearance9
+        Appearance23.TextHAlignAsString = "Left"
+        Me.cmbJobType.DisplayLayout.Override.HeaderAppearance = Appearance23
+        Me.cmbJobType.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
+        Me.cmbJobType.DisplayLayout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.WindowsXPCommand
+        Appearance14.BackColor = System.Drawing.SystemColors.Window
+        Appearance14.BorderColor = System.Drawing.Color.Silver
+        Me.cmbJobType.DisplayLayout.Override.RowAppearance = Appearance14
+        Me.cmbJobType.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[False]
+        Appearance13.BackColor = System.Drawing.SystemColors.ControlLight
+        Me.cmbJobType.DisplayLayout.Override.TemplateAddRowAppearance = Appearance13
+        Me.cmbJobType.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
+        Me.cmbJobType.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
+        Me.cmbJobType.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
+        Me.cmbJobType.Location = New System.Drawing.Point(81, 48)
+        Me.cmbJobType.Name = "cmbJobType"
+        Me.cmbJobType.Size = New System.Drawing.Size(129, 22)
+        Me.cmbJobType.TabIndex = 24
+        '
+        'dtTo
+        '
+        Me.dtTo.CustomFormat = "ddd   dd/MMM/yyyy"
+        Me.dtTo.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtTo.Location = New System.Drawing.Point(357, 49)
+        Me.dtTo.Name = "dtTo"
+        Me.dtTo.Size = New System.Drawing.Size(140, 20)
+        Me.dtTo.TabIndex = 11
+        '
+        'UltraLabel4
+        '
+        Me.UltraLabel4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UltraLabel4.Location = New System.Drawing.Point(261, 50)
+        Me.UltraLabel4.Name = "UltraLabel4"
+        Me.UltraLabel4.Size = New System.Drawing.Size(90, 19)
+        Me.UltraLabel4.TabIndex = 10
+        Me.UltraLabel4.Text = "Date (To) :"
+        '
+        'UltraLabel3
+        '
+        Me.UltraLabel3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UltraLabel3.Location = New System.Drawing.Point(10, 50)
+        Me.UltraLabel3.Name = "UltraLabel3"
+        Me.UltraLabel3.Size = New System.Drawing.Size(53, 19)
+        Me.UltraLabel3.TabIndex = 8
+        Me.UltraLabel3.Text = "Job Type:"
+        '
+        'dtFrom
+        '
+        Me.dtFrom.CustomFormat = "ddd   dd/MMM/yyyy"
+        Me.dtFrom.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtFrom.Location = New System.Drawing.Point(357, 21)
+        Me.dtFrom.Name = "dtFrom"
+        Me.dtFrom.Size = New System.Drawing.Size(140, 20)
+        Me.dtFrom.TabIndex = 7
+        '
+        'UltraLabel2
+        '
+        Me.UltraLabel2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UltraLabel2.Location = New System.Drawing.Point(261, 21)
+        Me.UltraLabel2.Name = "UltraLabel2"
+        Me.UltraLabel2.Size = New System.Drawing.Size(90, 19)
+        Me.UltraLabel2.TabIndex = 6
+        Me.UltraLabel2.Text = "Date (From) :"
+        '
+        'chkViewHrMin
+        '
+        Me.chkViewHrMin.Checked = True
+        Me.chkViewHrMin.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkViewHrMin.Location = New System.Drawing.Point(604, 52)
+        Me.chkViewHrMin.Name = "chkViewHrMin"
+        Me.chkViewHrMin.Size = New System.Drawing.Size(120, 20)
+        Me.chkViewHrMin.TabIndex = 4
+        Me.chkViewHrMin.Text = "View (hrs:mins)"
+        '
+        'btnSearch
+        '
+        Me.btnSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnSearch.Location = New System.Drawing.Point(765, 11)
+        Me.btnSearch.Name = "btnSearch"
+        Me.btnSearch.Size = New System.Drawing.Size(100, 40)
+        Me.btnSearch.TabIndex = 2
+        Me.btnSearch.Text = "Search"
+        '
+        'txtName
+        '
+        Me.txtName.Location = New System.Drawing.Point(81, 21)
+        Me.txtName.Name = "txtName"
+        Me.txtName.Size = New System.Drawing.Size(129, 21)
+        Me.txtName.TabIndex = 1
+        '
+        'UltraLabel1
+        '
+        Me.UltraLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UltraLabel1.Location = New System.Drawing.Point(10, 22)
+        Me.UltraLabel1.Name = "UltraLabel1"
+        Me.UltraLabel1.Size = New System.Drawing.Size(65, 19)
+        Me.UltraLabel1.TabIndex = 0
+        Me.UltraLabel1.Text = "Name :"
+        '
+        'UcGridNavigation921
+        '
+        Me.UcGridNavigation921.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.UcGridNavigation921.Location = New System.Drawing.Point(0, 477)
+        Me.UcGridNavigation921.MyGrid = Nothing
+        Me.UcGridNavigation921.Name = "UcGridNavigation921"
+        Me.UcGridNavigation921.Size = New System.Drawing.Size(868, 35)
+        Me.UcGridNavigation921.TabIndex = 1
+        '
+        'dg
+        '
+        Me.dg.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Appearance15.BackColor = System.Drawing.SystemColors.Window
+        Appearance15.BorderColor = System.Drawing.SystemColors.InactiveCaption
+        Me.dg.DisplayLayout.Appearance = Appearance15
+        Me.dg.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+        Me.dg.DisplayLayout.CaptionVisible = Infragistics.Win.DefaultableBoolean.[False]
+        Appearance10.BackColor = System.Drawing.SystemColors.ActiveBorder
+        Appearance10.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Appearance10.BackGradientStyle = Infragistics.Win.GradientStyle.Vertical
+        Appearance10.BorderColor = System.Drawing.SystemColors.Window
+        Me.dg.DisplayLayout.GroupByBox.Appearance = Appearance10
+        Appearance11.ForeColor = System.Drawing.SystemColors.GrayText
+        Me.dg.DisplayLayout.GroupByBox.BandLabelAppearance = Appearance11
+        Me.dg.DisplayLayout.GroupByBox.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+        Appearance12.BackColor = System.Drawing.SystemColors.ControlLightLight
+        Appearance12.BackColor2 = System.Drawing.SystemColors.Control
+        Appearance12.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+        Appearance12.ForeColor = System.Drawing.SystemColors.GrayText
+        Me.dg.DisplayLayout.GroupByBox.PromptAppearance = Appearance12
+        Me.dg.DisplayLayout.MaxColScrollRegions = 1
+        Me.dg.DisplayLayout.MaxRowScrollRegions = 1
+        Appearance16.BackColor = System.Drawing.SystemColors.Window
+        Appearance16.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.dg.DisplayLayout.Override.ActiveCellAppearance = Appearance16
+        Appearance18.BackColor = System.Drawing.SystemColors.Highlight
+        Appearance18.ForeColor = System.Drawing.SystemColors.HighlightText
+        Me.dg.DisplayLayout.Override.ActiveRowAppearance = Appearance18
+        Me.dg.DisplayLayout.Override.AllowAddNew = Infragistics.Win.UltraWinGrid.AllowAddNew.No
+        Me.dg.DisplayLayout.Override.AllowDelete = Infragistics.Win.DefaultableBoolean.[False]
+        Me.dg.DisplayLayout.Override.AllowUpdate = Infragistics.Win.DefaultableBoolean.[False]
+        Me.dg.DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Dotted
+        Me.dg.DisplayLayout.Override.BorderStyleRow = Infragistics.Win.UIElementBorderStyle.Dotted
+        Appearance17.BackColor = System.Drawing.SystemColors.Window
+        Me.dg.DisplayLayout.Override.CardAreaAppearance = Appearance17
+        Appearance21.BorderColor = System.Drawing.Color.Silver
+        Appearance21.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
+        Me.dg.DisplayLayout.Override.CellAppearance = Appearance21
+        Me.dg.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+        Me.dg.DisplayLayout.Override.CellPadding = 0
+        Appearance20.BackColor = System.Drawing.SystemColors.Control
+        Appearance20.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Appearance20.BackGradientAlignment = Infragistics.Win.GradientAlignment.Element
+        Appearance20.BackGradientStyle = Infragistics.Win.GradientStyle.Horizontal
+        Appearance20.BorderColor = System.Drawing.SystemColors.Window
+        Me.dg.DisplayLayout.Override.GroupByRowAppearance = Appearance20
+        Appearance22.TextHAlignAsString = "Left"
+        Me.dg.DisplayLayout.Override.HeaderAppearance = Appearance22
+        Me.dg.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
+        Me.dg.DisplayLayout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.WindowsXPCommand
+        Appearance19.BackColor = System.Drawing.SystemColors.Window
+        Appearance19.BorderColor = System.Drawing.Color.Silver
+        Me.dg.DisplayLayout.Override.RowAppearance = Appearance19
+        Me.dg.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[True]
+        Appearance24.BackColor = System.Drawing.SystemColors.ControlLight
+        Me.dg.DisplayLayout.Override.TemplateAddRowAppearance = Appearance24
+        Me.dg.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
+        Me.dg.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
+        Me.dg.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
+        Me.dg.Location = New System.Drawing.Point(0, 0)
+        Me.dg.Name = "dg"
+        Me.dg.Size = New System.Drawing.Size(868, 471)
+        Me.dg.TabIndex = 0
+        Me.dg.Text = "UltraGrid1"
+        '
+        'UltraExplorerBar1
+        '
+        Me.UltraExplorerBar1.Dock = System.Windows.Forms.DockStyle.Fill
+        UltraExplorerBarItem1.Key = "Edit"
+        Appearance3.Image = CType(resources.GetObject("Appearance3.Image"), Object)
+        UltraExplorerBarItem1.Settings.AppearancesLarge.Appearance = Appearance3
+        UltraExplorerBarItem1.Text = "Edit"
+        UltraExplorerBarItem1.Visible = False
+        UltraExplorerBarItem2.Key = "Print"
+        Appearance27.Image = CType(resources.GetObject("Appearance27.Image"), Object)
+        UltraExplorerBarItem2.Settings.AppearancesLarge.Appearance = Appearance27
+        UltraExplorerBarItem2.Text = "Print"
+        UltraExplorerBarItem3.Key = "Excel"
+        Appearance2.Image = CType(resources.GetObject("Appearance2.Image"), Object)
+        UltraExplorerBarItem3.Settings.AppearancesLarge.Appearance = Appearance2
+        UltraExplorerBarItem3.Text = "Excel"
+        UltraExplorerBarGroup1.Items.AddRange(New Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarItem() {UltraExplorerBarItem1, UltraExplorerBarItem2, UltraExplorerBarItem3})
+        UltraExplorerBarGroup1.Key = "Job Summary"
+        UltraExplorerBarGroup1.Text = "Job Summary"
+        Me.UltraExplorerBar1.Groups.AddRange(New Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarGroup() {UltraExplorerBarGroup1})
+        Me.UltraExplorerBar1.GroupSettings.Style = Infragistics.Win.UltraWinExplorerBar.GroupStyle.LargeImagesWithTextBelow
+        Me.UltraExplorerBar1.ImageSizeLarge = New System.Drawing.Size(64, 64)
+        Me.UltraExplorerBar1.Location = New System.Drawing.Point(0, 0)
+        Me.UltraExplorerBar1.Name = "UltraExplorerBar1"
+        Me.UltraExplorerBar1.Size = New System.Drawing.Size(216, 596)
+        Me.UltraExplorerBar1.Style = Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarStyle.Listbar
+        Me.UltraExplorerBar1.TabIndex = 0
+        '
+        'UltraGridPrintDocument1
+        '
+        Me.UltraGridPrintDocument1.Grid = Me.dg
+        '
+        'UltraPrintPreviewDialog1
+        '
+        Me.UltraPrintPreviewDialog1.Document = Me.UltraGridPrintDocument1
+        Me.UltraPrintPreviewDialog1.Name = "UltraPrintPreviewDialog1"
+        '
+        'frmByJobsReport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1096, 600)
+        Me.Controls.Add(Me.SplitContainer1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmByJobsReport"
+        Me.Text = "frmUsersView"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.SplitContainer1.Panel1.ResumeLayout(False)
+        Me.SplitContainer1.Panel2.ResumeLayout(False)
+        Me.SplitContainer1.ResumeLayout(False)
+        Me.SplitContainer2.Panel1.ResumeLayout(False)
+        Me.SplitContainer2.Panel1.PerformLayout()
+        Me.SplitContainer2.Panel2.ResumeLayout(False)
+        Me.SplitContainer2.ResumeLayout(False)
+        CType(Me.cmbJobType, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.chkViewHrMin, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtName, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dg, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.UltraExplorerBar1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents UltraExplorerBar1 As Infragistics.Win.UltraWinExplorerBar.UltraExplorerBar
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents dg As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents txtName As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents UltraLabel1 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents btnSearch As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraLabel2 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents dtFrom As System.Windows.Forms.DateTimePicker
+    Friend WithEvents chkViewHrMin As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents UltraGridPrintDocument1 As Infragistics.Win.UltraWinGrid.UltraGridPrintDocument
+    Friend WithEvents UltraPrintPreviewDialog1 As Infragistics.Win.Printing.UltraPrintPreviewDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents UltraGridExcelExporter1 As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents dtTo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents UltraLabel4 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents UcGridNavigation921 As ucGridNavigation92.ucGridNavigation92
+    Friend WithEvents cmbJobType As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents UltraLabel3 As Infragistics.Win.Misc.UltraLabel
+End Class
