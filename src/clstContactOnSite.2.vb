@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' <param name="decContactOnSiteID">decContactOnSiteID: Primary Key</param>
     ''' <returns>Datatable: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal decContactOnSiteID As Decimal) As DataTable
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal decContactOnSiteID As Decimal) As DataTable
 
         ' The sort clause is checked before the SQL is built or a connection is opened, so a
         ' rejected clause never reaches the server.
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' </summary>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet() As DataSet
+    Friend Shared Function GetDataSet() As DataSet
 
         ' Reads the whole table with no filter and no sort, so row order is up to the server.
         Dim strSQL As String
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' <param name="strOrderBy">The data column(s) to sort the table by</param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As DataSet
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As DataSet
 
         ' Reads the whole table sorted by the caller's clause. The clause is inserted as text, so
         ' it must pass IsValidOrderBy.
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' </param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As DataSet
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As DataSet
 
         ' Builds one exact-match condition per parameter, taking the column from the parameter
         ' name, with no sort.
@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' </param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As DataSet
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As DataSet
 
         ' Same filter as GetDataSet(ParamArray), followed by the caller's sort clause.
         Dim lstrWheres As List(Of String)
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' </param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As DataSet
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As DataSet
 
         ' Builds one condition per parameter. String values use LIKE and all other values use "=".
         Dim lstrWheres As List(Of String)
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' </param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As DataSet
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As DataSet
 
         ' Same filter as GetDataSetLike, followed by the caller's sort clause.
         Dim lstrWheres As List(Of String)
@@ -476,7 +476,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' <param name="decContactOnSiteID">decContactOnSiteID: Primary Key</param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal decContactOnSiteID As Decimal) As DataSet
+    Friend Shared Function GetDataSet(ByVal decContactOnSiteID As Decimal) As DataSet
 
         ' Returns the rows whose ContactOnSiteID equals the key. A key with no match gives a table
         ' with no rows, not an error.
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' <param name="decContactOnSiteID">decContactOnSiteID: Primary Key</param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal decContactOnSiteID As Decimal) As DataSet
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal decContactOnSiteID As Decimal) As DataSet
 
         ' Filters by the key like GetDataSet(Decimal), then applies the caller's sort clause.
         Dim strSQL As String
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' <param name="decContactOnSiteID">decContactOnSiteID: Primary Key</param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal decContactOnSiteID As Decimal) As DataSet
+    Friend Shared Function GetRecord(ByVal decContactOnSiteID As Decimal) As DataSet
 
         ' This runs the same query as GetDataSet(Decimal); only the method name in the error
         ' message differs.
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' </param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As DataSet
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As DataSet
 
         ' Nothing limits the result to one row. Every row that matches all the filters is
         ' returned, and no filters returns the whole table.
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' </param>
     ''' <returns>Dataset: tContactOnSite</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As DataSet
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As DataSet
 
         ' Nothing limits the result to one row. Every row that matches all the filters is
         ' returned, and no filters returns the whole table.
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' <param name="scConnection">Connection to an open database</param>
     ''' <returns>tContactOnSite Datarow</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As DataRow
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As DataRow
 
         ' The connection belongs to the caller. If it is closed, Fill opens it and closes it
         ' again; if it is open, it is left open. The query has no WHERE or ORDER BY, so the whole

@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clstLeave
     ''' <param name="dtLeaveSentToMYOBDate"></param>
     ''' <param name="blnLeaveIsSent"></param>
     ''' <returns>The new value of the "LeaveID" column.</returns>
-    Friend Overloads Shared Function Insert( _
+    Friend Shared Function Insert( _
                     ByVal decAbsentTypeID As Decimal, _
                     ByVal strLeaveDescription As String, _
                     ByVal dtLeaveStartDate As Date, _
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clstLeave
     ''' The caller chooses LeaveID, so nothing is returned. The key is not read back, and no
     ''' identity query is issued.
     ''' </summary>
-    Friend Overloads Shared Sub Insert( _
+    Friend Shared Sub Insert( _
                     ByVal decLeaveID As Decimal, _
                     ByVal decAbsentTypeID As Decimal, _
                     ByVal strLeaveDescription As String, _
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clstLeave
     ''' Runs on a connection the caller owns. It must already be open, it is left open, and
     ''' session settings the caller applied to it stay in effect for this insert.
     ''' </summary>
-    Friend Overloads Shared Function Insert( _
+    Friend Shared Function Insert( _
                     ByVal scConnection As SqlConnection, _
                     ByVal decAbsentTypeID As Decimal, _
                     ByVal strLeaveDescription As String, _
@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clstLeave
     ''' not closed here, and must not hold a pending local transaction, because the command gets
     ''' none.
     ''' </summary>
-    Friend Overloads Shared Sub Insert( _
+    Friend Shared Sub Insert( _
                     ByVal scConnection As SqlConnection, _
                     ByVal decLeaveID As Decimal, _
                     ByVal decAbsentTypeID As Decimal, _
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clstLeave
     ''' Use this overload when the insert must commit or roll back together with other work.
     ''' scConnection must be the open connection on which stTransaction was started.
     ''' </summary>
-    Friend Overloads Shared Function Insert( _
+    Friend Shared Function Insert( _
                     ByVal scConnection As SqlConnection, _
                     ByVal stTransaction As SqlTransaction, _
                     ByVal decAbsentTypeID As Decimal, _

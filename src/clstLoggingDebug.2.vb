@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidLoggingDebugID As System.Guid, ByVal strLoggingDescription As System.String, ByVal dtLoggingCreated As System.Nullable(Of System.DateTime), ByVal dtLoggingStart As System.Nullable(Of System.DateTime), ByVal dtLoggingEnd As System.Nullable(Of System.DateTime))
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidLoggingDebugID As System.Guid, ByVal strLoggingDescription As System.String, ByVal dtLoggingCreated As System.Nullable(Of System.DateTime), ByVal dtLoggingStart As System.Nullable(Of System.DateTime), ByVal dtLoggingEnd As System.Nullable(Of System.DateTime))
 
         ' Every column is written on each call, so a Nothing argument stores NULL instead of
         ' keeping the current value. Use the ParamArray overload to change only some columns.
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
 
     End Sub
 
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidLoggingDebugID As System.Guid, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidLoggingDebugID As System.Guid, ByVal ParamArray aspParams() As SqlParameter)
         Dim lstSetColumns As New List(Of String)
         Try
             ' With no parameters the SET list is empty and "UPDATE [tLoggingDebug] SET  WHERE ..."
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow() As DataRow
+    Friend Shared Function GetDataRow() As DataRow
         Dim drLoggingDebug As DataRow = Nothing
         Try
             ' There is no ORDER BY, so SQL Server does not guarantee which row comes first, and
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As DataRow
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As DataRow
         Dim drLoggingDebug As DataRow = Nothing
 
         Try
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal guidLoggingDebugID As System.Guid) As DataRow
+    Friend Shared Function GetDataRow(ByVal guidLoggingDebugID As System.Guid) As DataRow
         Dim drLoggingDebug As DataRow = Nothing
         Try
             Dim strSQLStatement As String = "SELECT [LoggingDebugID], [LoggingDescription], [LoggingCreated], [LoggingStart], [LoggingEnd] FROM [tLoggingDebug] WHERE [LoggingDebugID] = @LoggingDebugID"

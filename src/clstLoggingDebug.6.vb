@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' <param name="scConnection">An open <c>SqlConnection</c> object to be used.</param>
   ''' <param name="stTransaction">A <c>SqlTransaction</c> object, or <c>Nothing</c>.</param>
   ''' <returns>A <c>DataTable</c> containing the data retrieved.</returns>
-  Friend Overloads Shared Function GetDataTable( _
+  Friend Shared Function GetDataTable( _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction) _
    As DataTable
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   '''   No checking is done here for proper usage of <c>ORDER BY</c>.
   ''' </note>
   ''' </remarks>
-  Friend Overloads Shared Function GetDataTableSort( _
+  Friend Shared Function GetDataTableSort( _
    ByVal strOrderBy As String, _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction) _
@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' aspSelectParameters( 0 ) = New SqlParameter( "@MyKey", CInt( intKeyValue ) )
   ''' </code>
   ''' </example>
-  Friend Overloads Shared Function GetDataTable( _
+  Friend Shared Function GetDataTable( _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
    ByVal ParamArray aspParams As SqlParameter()) _
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' aspSelectParameters( 0 ) = New SqlParameter( "@MyKey", CInt( intKeyValue ) )
   ''' </code>
   ''' </example>
-  Friend Overloads Shared Function GetDataTableSort( _
+  Friend Shared Function GetDataTableSort( _
    ByVal strOrderBy As String, _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' aspSelectParameters( 0 ) = New SqlParameter( "@MyKey", CInt( intKeyValue ) )
   ''' </code>
   ''' </example>
-  Friend Overloads Shared Function GetDataTableLike( _
+  Friend Shared Function GetDataTableLike( _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
    ByVal ParamArray aspParams As SqlParameter()) _
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' aspSelectParameters( 0 ) = New SqlParameter( "@MyKey", CInt( intKeyValue ) )
   ''' </code>
   ''' </example>
-  Friend Overloads Shared Function GetDataTableLikeSort( _
+  Friend Shared Function GetDataTableLikeSort( _
    ByVal strOrderBy As String, _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' <param name="stTransaction">A <c>SqlTransaction</c> object, or <c>Nothing</c>.</param>
   ''' <param name="guidLoggingDebugID">Specifies the value of <b><c>LoggingDebugID</c></b> for which to retrieve data.</param>
   ''' <returns>A <c>DataTable</c> containing the data retrieved.</returns>
-  Friend Overloads Shared Function GetDataTable( _
+  Friend Shared Function GetDataTable( _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
    ByVal guidLoggingDebugID As Guid) _
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' <param name="stTransaction">A <c>SqlTransaction</c> object, or <c>Nothing</c>.</param>
   ''' <param name="guidLoggingDebugID">Specifies the value of <b><c>LoggingDebugID</c></b> for which to retrieve data.</param>
   ''' <returns>A <c>DataTable</c> containing the data retrieved.</returns>
-  Friend Overloads Shared Function GetDataTableSort( _
+  Friend Shared Function GetDataTableSort( _
    ByVal strOrderBy As String, _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' This method is provided if other tables will later be related to <c>tLoggingDebug</c> as
   ''' master-detail and DataSet functionality is desired.
   ''' </remarks>
-  Friend Overloads Shared Function GetDataSet( _
+  Friend Shared Function GetDataSet( _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction) _
    As DataSet
@@ -690,7 +690,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' This method is provided if other tables will later be related to <c>tLoggingDebug</c> as
   ''' master-detail and DataSet functionality is desired.
   ''' </remarks>
-  Friend Overloads Shared Function GetDataSetSort( _
+  Friend Shared Function GetDataSetSort( _
    ByVal strOrderBy As String, _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction) _
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' aspSelectParameters( 0 ) = New SqlParameter( "@MyKey", CInt( intKeyValue ) )
   ''' </code>
   ''' </example>
-  Friend Overloads Shared Function GetDataSet( _
+  Friend Shared Function GetDataSet( _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
    ByVal ParamArray aspParams As SqlParameter()) _
@@ -861,7 +861,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' aspSelectParameters( 0 ) = New SqlParameter( "@MyKey", CInt( intKeyValue ) )
   ''' </code>
   ''' </example>
-  Friend Overloads Shared Function GetDataSetSort( _
+  Friend Shared Function GetDataSetSort( _
    ByVal strOrderBy As String, _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
@@ -957,7 +957,7 @@ Partial Friend NotInheritable Class clstLoggingDebug
   ''' aspSelectParameters( 0 ) = New SqlParameter( "@MyKey", CInt( intKeyValue ) )
   ''' </code>
   ''' </example>
-  Friend Overloads Shared Function GetDataSetLike( _
+  Friend Shared Function GetDataSetLike( _
    ByVal scConnection As SqlConnection, _
    ByVal stTransaction As SqlTransaction, _
    ByVal ParamArray aspParams As SqlParameter()) _

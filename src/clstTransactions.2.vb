@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clstTransactions
               "[TransactionsIsSent] " & _
             "FROM [tTransactions]"
 
-      Using scConnection As New SqlConnection(mdlStartUp.gConnectionString())
+      Using scConnection As New SqlConnection(mdlStartUp.gConnectionString)
         scConnection.Open()
         Using cmSelect As New SqlCommand(strSelect, scConnection)
           Using daAdapter As New SqlDataAdapter(cmSelect)

@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of Database Table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
     ) As DataTable
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of Database Table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams As SqlParameter() _
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -602,7 +602,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableLike( _
+    Friend Shared Function GetDataTableLike( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams As SqlParameter() _
@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableLikeSort( _
+    Friend Shared Function GetDataTableLikeSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -803,7 +803,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal guidTransactionID As Guid _
@@ -876,7 +876,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -950,7 +950,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of Database Table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
     ) As DataSet
@@ -1020,7 +1020,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of Database Table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
@@ -1090,7 +1090,7 @@ Partial Friend NotInheritable Class clstTransactions
     ''' Name of Database Table used in this function is tTransactions.
     ''' This function is best used in conjunction with a a client side DataView
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams As SqlParameter() _

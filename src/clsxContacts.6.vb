@@ -7,7 +7,7 @@ Imports System.Text.RegularExpressions
 Partial Friend NotInheritable Class clsxContacts
 
     'GetDataSet: Returns entire table as dataset
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
         As DataSet
@@ -84,7 +84,7 @@ Partial Friend NotInheritable Class clsxContacts
     End Function
 
     'GetDataSetSort: Returns entire table as dataset
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsxContacts
 
     'GetDataSetLike: Returns entire table as dataset
     'Match LIKE to string param, = for everything else
-    Friend Overloads Shared Function GetDataSetLike( _
+    Friend Shared Function GetDataSetLike( _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
         As DataSet
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsxContacts
 
     'GetDataSetLikeSort: Returns entire table as dataset
     'Match LIKE to string param, = for everything else
-    Friend Overloads Shared Function GetDataSetLikeSort( _
+    Friend Shared Function GetDataSetLikeSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsxContacts
     End Function
 
     'Returns a single row using the primary key field
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlConnection, _
         ByVal lngContactID As Long _
         ) As DataSet
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsxContacts
     End Function
 
     'Returns a single row using the primary key field
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal lngContactID As Long _
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsxContacts
     End Function
 
     'GetRecord: Returns a single row using the primary key field
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
         ByVal scConnection As SqlConnection, _
         ByVal lngContactID As Long) As DataSet
 
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsxContacts
 
     'GetRecord: Returns rows using compound primary key fields
     '[ContactID], [ContactCode], [ContactPosition], [ContactFirstName], [ContactLastName], [ContactInitials], [ContactPhone1], [ContactPhone2], [ContactMobile], [ContactFax], [ContactEmail], [ContactNote], [ContactIsActive], [SalutationID], [CompanyID], [DepartmentID], [ContactPicture], [PaymentTypeID], [ContactEmployeeNumber], [ContactEmployeeCode]
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
         As DataSet
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsxContacts
     'GetRecordLike: Returns rows using compound primary key fields
     'Match LIKE to string param, = for everything else
     '[ContactID], [ContactCode], [ContactPosition], [ContactFirstName], [ContactLastName], [ContactInitials], [ContactPhone1], [ContactPhone2], [ContactMobile], [ContactFax], [ContactEmail], [ContactNote], [ContactIsActive], [SalutationID], [CompanyID], [DepartmentID], [ContactPicture], [PaymentTypeID], [ContactEmployeeNumber], [ContactEmployeeCode]
-    Friend Overloads Shared Function GetRecordLike( _
+    Friend Shared Function GetRecordLike( _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
         As DataSet
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsxContacts
     End Function
 
     'Returns a DataRow (or Nothing)
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
         ) As DataRow
@@ -653,7 +653,7 @@ Partial Friend NotInheritable Class clsxContacts
     End Function
 
     'Returns a DataRow (or Nothing)
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) _

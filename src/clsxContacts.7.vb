@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' required the <c>LIKE</c> operator rather than the <c>=</c> operator.
   ''' </remarks>
   ''' ----------------------------------------------------------------------------
-  Friend Overloads Shared Function GetDataRowLike( _
+  Friend Shared Function GetDataRowLike( _
       ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction, _
       ByVal ParamArray aspParams() As SqlParameter _
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' <param name="scConnection">Connection to server/database</param>
   ''' <param name="stTransaction">Transaction</param>
   ''' ----------------------------------------------------------------------------
-  Friend Overloads Shared Function GetDataRow( _
+  Friend Shared Function GetDataRow( _
       ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction, _
       ByVal lngContactID As Int64 _
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' <param name="scConnection">Connection to server/database</param>
   ''' <param name="stTransaction">Transaction</param>
   ''' ----------------------------------------------------------------------------
-  Friend Overloads Shared Function GetDataTable( _
+  Friend Shared Function GetDataTable( _
       ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction _
     ) As DataTable
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsxContacts
     Return dtResult
   End Function
 
-  Friend Overloads Shared Function GetDataTableSort( _
+  Friend Shared Function GetDataTableSort( _
   ByVal strOrderBy As String, _
   ByVal scConnection As SqlConnection, _
   ByVal stTransaction As SqlTransaction) As DataTable
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' <see cref="DbParameter"/>
   ''' </param>
   ''' ----------------------------------------------------------------------------
-  Friend Overloads Shared Function GetDataTable( _
+  Friend Shared Function GetDataTable( _
       ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction, _
       ByVal ParamArray aspParams() As SqlParameter _
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsxContacts
     Return dtResult
   End Function
 
-  Friend Overloads Shared Function GetDataTableSort( _
+  Friend Shared Function GetDataTableSort( _
     ByVal strOrderBy As String, _
     ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction, _
@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' <see cref="DbParameter"/>
   ''' </param>
   ''' ----------------------------------------------------------------------------
-  Friend Overloads Shared Function GetDataTableLike( _
+  Friend Shared Function GetDataTableLike( _
       ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction, _
       ByVal ParamArray aspParams() As SqlParameter _
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsxContacts
     Return dtResult
   End Function
 
-  Friend Overloads Shared Function GetDataTableLikeSort( _
+  Friend Shared Function GetDataTableLikeSort( _
     ByVal strOrderBy As String, _
     ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction, _
@@ -728,7 +728,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' <param name="scConnection">Connection to server/database</param>
   ''' <param name="stTransaction">Transaction</param>
   ''' ----------------------------------------------------------------------------
-  Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+  Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction, _
       ByVal lngContactID As Int64) As DataTable
     Dim dtResult As DataTable
@@ -784,7 +784,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' <summary>
   ''' This behaves like the key lookup above, with the caller's order appended after the key filter.
   ''' </summary>
-  Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction, _
       ByVal lngContactID As Int64) As DataTable
     Dim dtResult As DataTable
@@ -854,7 +854,7 @@ Partial Friend NotInheritable Class clsxContacts
   ''' <param name="scConnection">Connection to server/database</param>
   ''' <param name="stTransaction">Transaction</param>
   ''' ----------------------------------------------------------------------------
-  Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+  Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction) As DataSet
     Dim dsResult As DataSet
     Try
@@ -905,7 +905,7 @@ Partial Friend NotInheritable Class clsxContacts
     Return dsResult
   End Function
 
-  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction) As DataSet
     Dim dsResult As DataSet
     Try

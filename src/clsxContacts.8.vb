@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsxContacts
     ''' <summary>
     ''' Attempts to get a contact's ID given the contact code and a Boolean value indicating whether the contact is active.
     ''' </summary>
-    Friend Overloads Shared Function GetID(ByVal strCode As String, ByVal blnIsActive As Boolean) As Long
+    Friend Shared Function GetID(ByVal strCode As String, ByVal blnIsActive As Boolean) As Long
 
         ' A return of 0 means no contact matched the code and active flag. There is no Try block
         ' here, so SQL errors reach the caller unwrapped, unlike the other methods in this class.

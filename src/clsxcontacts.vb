@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsxContacts
 	''' </summary>
 	''' <returns>Primary key value of the record inserted</returns>
 	''' <remarks></remarks>
-	Friend Overloads Shared Function Insert( _
+	Friend Shared Function Insert( _
 			ByVal strContactCode As String, _
 			ByVal strContactPosition As String, _
 			ByVal strContactFirstName As String, _
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsxContacts
 	''' Insert a new record in table "xContacts"
 	''' </summary>
 	''' <remarks></remarks>
-	Friend Overloads Shared Sub Insert( _
+	Friend Shared Sub Insert( _
 			ByVal lngContactID As Long, _
 			ByVal strContactCode As String, _
 			ByVal strContactPosition As String, _
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsxContacts
 	''' </summary>
 	''' <returns>Primary key value of the record inserted</returns>
 	''' <remarks></remarks>
-	Friend Overloads Shared Function Insert( _
+	Friend Shared Function Insert( _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ByVal strContactCode As String, _
 			ByVal strContactPosition As String, _
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsxContacts
 	''' Insert a new record in table "xContacts"
 	''' </summary>
 	''' <remarks></remarks>
-	Friend Overloads Shared Sub Insert( _
+	Friend Shared Sub Insert( _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ByVal lngContactID As Long, _
 			ByVal strContactCode As String, _
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsxContacts
 	''' </summary>
 	''' <returns>Primary key value of the record inserted</returns>
 	''' <remarks></remarks>
-	Friend Overloads Shared Function Insert( _
+	Friend Shared Function Insert( _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal strContactCode As String, _
