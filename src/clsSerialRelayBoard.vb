@@ -106,6 +106,11 @@ Public Class clsSerialRelayBoard
         commPort.WriteTimeout = 2000
 
     End Sub
+
+    Public Sub New(ByVal strPortName As String)
+        Me.New()
+        strSerialPortName = strPortName
+    End Sub
     Public Sub Dispose()
 
         commPort.Close()

@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clstTransactions
 
             ' Every automatic entry carries the comment "Auto - Valid", which is the value
             ' CorrectAutoMode searches for.
-            Insert(Now(), lngTransactionTypeID, True, Now(), "Auto - Valid", False, lngContactID)
+            Insert(Now(), lngTransactionTypeID, True, Now(), "Auto - Valid", False, lngContactID, Nothing, Nothing)
         Else
 
             strAction = "Error - Invalid Code"

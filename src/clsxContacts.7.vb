@@ -7,6 +7,29 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsxContacts
 
+  '  Table and column names of xContacts
+  Friend Const TABLE_NAME As String = "xContacts"
+  Friend Const KEYCONTACTID As String = "ContactID"
+  Friend Const KEYCONTACTCODE As String = "ContactCode"
+  Friend Const KEYCONTACTPOSITION As String = "ContactPosition"
+  Friend Const KEYCONTACTFIRSTNAME As String = "ContactFirstName"
+  Friend Const KEYCONTACTLASTNAME As String = "ContactLastName"
+  Friend Const KEYCONTACTINITIALS As String = "ContactInitials"
+  Friend Const KEYCONTACTPHONE1 As String = "ContactPhone1"
+  Friend Const KEYCONTACTPHONE2 As String = "ContactPhone2"
+  Friend Const KEYCONTACTMOBILE As String = "ContactMobile"
+  Friend Const KEYCONTACTFAX As String = "ContactFax"
+  Friend Const KEYCONTACTEMAIL As String = "ContactEmail"
+  Friend Const KEYCONTACTNOTE As String = "ContactNote"
+  Friend Const KEYCONTACTISACTIVE As String = "ContactIsActive"
+  Friend Const KEYSALUTATIONID As String = "SalutationID"
+  Friend Const KEYCOMPANYID As String = "CompanyID"
+  Friend Const KEYDEPARTMENTID As String = "DepartmentID"
+  Friend Const KEYCONTACTPICTURE As String = "ContactPicture"
+  Friend Const KEYPAYMENTTYPEID As String = "PaymentTypeID"
+  Friend Const KEYCONTACTEMPLOYEENUMBER As String = "ContactEmployeeNumber"
+  Friend Const KEYCONTACTEMPLOYEECODE As String = "ContactEmployeeCode"
+
   '  Allow only column names, brackets, dots, commas and sort directions in ORDER BY
   Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
     ' A null order is accepted without running the pattern.

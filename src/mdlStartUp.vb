@@ -55,6 +55,8 @@ Module mdlStartUp
 
     Public g_strReportView As String
     Public g_strDefaultPrinter As String
+    Public g_strScannedCode As String
+    Public gMultiscan As Boolean
 
     ''' <summary>
     ''' These paths are the literal text in the create-database script that gets swapped for
