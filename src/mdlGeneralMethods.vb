@@ -118,10 +118,57 @@ Module mdlGeneralMethods
             {"MorningShiftStart", "06:00:00", "Morning shift start."},
             {"AfternoonShiftStart", "14:00:00", "Afternoon shift start."},
             {"NightShiftStart", "22:00:00", "Night shift start."},
+            {"StartOfWeekDay", "Monday", "First day of the pay week."},
             {"DefaultExportPath", Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & Path.DirectorySeparatorChar, "Folder of the exported files."}}
         For i As Integer = 0 To strConfiguration.GetUpperBound(0)
             InsertLookupIfMissing("tConfiguration", New String() {"ConfigurationKey", "ConfigurationValue", "ConfigurationDescription"}, New Object() {strConfiguration(i, 0), strConfiguration(i, 1), strConfiguration(i, 2)})
         Next
     End Sub
+
+    Public Enum TimeRounding
+        _15_Minutes = 15
+    End Enum
+
+    ''' <summary>
+    ''' Minutes rounded to the nearest step of enmRounding minutes; a value half way goes down, as
+    ''' the daily report's quarter rounding does (7.5 gives 0, 8 gives 15).
+    ''' </summary>
+    Public Function RoundNearestMinutes(ByVal dblMinutes As Double, ByVal enmRounding As TimeRounding) As Double
+        Return Math.Ceiling(dblMinutes / enmRounding - 0.5) * enmRounding
+    End Function
+
+    ''' <summary>
+    ''' Records a clocking of the contact and returns its TransactionID. intAbsentTypeID is the
+    ''' tAbsentType of the clocking, 0 for none.
+    ''' </summary>
+    Public Function SaveTransactionRecord(ByVal lngContactID As Long, ByVal dtTransactionDateTime As Date, ByVal enmAction As acAction, ByVal intAbsentTypeID As Integer) As Guid
+        Dim decAbsentTypeID As Decimal? = Nothing
+        If intAbsentTypeID > 0 Then decAbsentTypeID = intAbsentTypeID
+        Return clstTransactions.Insert(dtTransactionDateTime, clstTransactionTypes.GetID(enmAction.ToString.Replace("_", " ")), True, Now, "Valid", False, lngContactID, decAbsentTypeID, Nothing)
+    End Function
+
+    Public Sub SaveJobTransactionLink(ByVal lngJobID As Long, ByVal guidTransactionID As Guid, ByVal dtDate As Date)
+        Call New clstlnkJobTransactions().Insert(lngJobID, guidTransactionID, dtDate, True, False)
+    End Sub
+
+    Public Sub JobTransactionLinkUpdate(ByVal guidTransactionID As Guid, ByVal dtDate As Date)
+        Using cn As New SqlConnection(gConnectionString)
+            cn.Open()
+            Using cmd As New SqlCommand("UPDATE tlnkJobTransactions SET lnkJobTransactionDate = @lnkJobTransactionDate WHERE (TransactionID = @TransactionID)", cn)
+                cmd.Parameters.Add("@lnkJobTransactionDate", SqlDbType.DateTime).Value = dtDate
+                cmd.Parameters.Add("@TransactionID", SqlDbType.UniqueIdentifier).Value = guidTransactionID
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The JobID linked to the clocking, or 0.
+    ''' </summary>
+    Public Function JobTransactionLinkGetJobID(ByVal guidTransactionID As Guid) As Long
+        Dim drLink As DataRow = New clstlnkJobTransactions().GetDataRow(New SqlParameter("@TransactionID", guidTransactionID))
+        If drLink Is Nothing Then Return 0
+        Return CLng(drLink("JobID"))
+    End Function
 
 End Module

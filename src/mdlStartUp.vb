@@ -36,7 +36,7 @@ Module mdlStartUp
     Public gblnLiveData As Boolean
     Public gDateStart As Date
     Public gDateEnd As Date
-    Public gTransactionID As Long
+    Public gTransactionID As Guid
     Public gTimeSheetID As Long
     Public gDate As Date
     Public gConfigurationID As Long
