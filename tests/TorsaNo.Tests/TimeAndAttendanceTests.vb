@@ -34,4 +34,21 @@ Public Class TimeAndAttendanceFormatTests
         Assert.Equal(dblExpected, RoundNearestMinutes(dblMinutes, TimeRounding._15_Minutes))
     End Sub
 
+    <Fact>
+    Public Sub CSVFileHoldsTheColumnNamesThenTheRowsQuotedWhereNeeded()
+        Dim dtTable As New DataTable
+        dtTable.Columns.Add("Employee_Number")
+        dtTable.Columns.Add("Normal_Hours")
+        dtTable.Rows.Add("E1", "465")
+        dtTable.Rows.Add("Lee, ""Ann""", DBNull.Value)
+        Dim dsData As New DataSet
+        dsData.Tables.Add(dtTable)
+        Dim strFile As String = IO.Path.GetTempFileName
+
+        Call New clsCSVFormat(dsData, strFile).writeData()
+
+        Assert.Equal(New String() {"Employee_Number,Normal_Hours", "E1,465", """Lee, """"Ann"""""","}, IO.File.ReadAllLines(strFile))
+        IO.File.Delete(strFile)
+    End Sub
+
 End Class

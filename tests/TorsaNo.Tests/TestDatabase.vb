@@ -1,0 +1,32 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports TorsaNo
+
+''' <summary>
+''' Makes the test database of the tests' ConnectionString afresh from the program's create-tables
+''' script, adds the columns the program adds at start-up and seeds its look-up rows, once per run.
+''' </summary>
+Public Class TestDatabase
+
+    Private Shared m_blnMade As Boolean
+
+    Public Sub New()
+        If m_blnMade Then Exit Sub
+        m_blnMade = True
+        Dim scbMaster As New SqlConnectionStringBuilder(gConnectionString)
+        Dim strDatabase As String = scbMaster.InitialCatalog
+        scbMaster.InitialCatalog = "master"
+        Try
+            SQLHelper.ExecuteNonQuery(scbMaster.ConnectionString, CommandType.Text, "DROP DATABASE [" & strDatabase & "]")
+        Catch ex As SqlException
+        End Try
+        SQLHelper.ExecuteNonQuery(scbMaster.ConnectionString, CommandType.Text, "CREATE DATABASE [" & strDatabase & "]")
+        SQLHelper.ExecuteNonQuery(gConnectionString, CommandType.Text, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SQL Scripts", "CyrofenAssetManager_CreateTables.sql")).Replace("GO", vbCrLf))
+        For Each strDay As String In New String() {"", "Fri", "Sat", "Sun", "Pub"}
+            clsGeneralMethods.SQLAddFieldToTable("tPaymentType", "PaymentType" & strDay & "PaidBreak", clsGeneralMethods.DataType._Numeric, 2)
+            clsGeneralMethods.SQLAddFieldToTable("tPaymentType", "PaymentType" & strDay & "FixTime", clsGeneralMethods.DataType._Numeric, 2)
+        Next
+        InsertProgramRequiredLookupData()
+    End Sub
+
+End Class
