@@ -252,6 +252,8 @@ Namespace Global.Infragistics.Win.Printing
 
         Private Sub PrintClick(sender As Object, e As EventArgs)
             Try
+                ' The preview leaves its own controller on the document; printing needs the standard one.
+                Document.PrintController = New StandardPrintController()
                 Document.Print()
             Catch ex As Exception
                 MessageBox.Show(Me, ex.Message, Text)
