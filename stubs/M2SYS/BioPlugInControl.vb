@@ -102,7 +102,7 @@ Namespace M2SYS.BioPlugIn
                 Exit Sub
             End If
             DeleteRows(id)
-            Execute("INSERT INTO PERSON (PERSONID, REGISTRATIONNO, LASTMODIFIEDDATE, STATUS) VALUES (@ID, @RegistrationNo, @Date, 'Registered')", id)
+            Execute("INSERT INTO PERSON (PERSONID, REGISTRATIONNO, LASTMODIFIEDDATE, STATUS) VALUES (@ID, @RegistrationNo, @Date, @Status)", id)
             Execute("INSERT INTO TEMPLATES (TEMPLATECODE, FINGERSELECT, GUAR, RESIDENTID) VALUES (@ID, @FingerSelect, @Guar, @RegistrationNo)", id, strFinger)
             RaiseEvent OnRegistration(Me, New OnRegistrationEventArgs("0"))
         End Sub
@@ -127,6 +127,7 @@ Namespace M2SYS.BioPlugIn
                 cmd.Parameters.AddWithValue("@ID", CStr(id))
                 cmd.Parameters.AddWithValue("@RegistrationNo", CLng(id))
                 cmd.Parameters.AddWithValue("@Date", Now)
+                cmd.Parameters.AddWithValue("@Status", "Registered")
                 cmd.Parameters.AddWithValue("@FingerSelect", If(strFingerSelect, CObj(DBNull.Value)))
                 cmd.Parameters.AddWithValue("@Guar", System.Text.Encoding.UTF8.GetBytes(strFinger))
                 cmd.ExecuteNonQuery()
