@@ -20,7 +20,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),
-         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8086/Service1.asmx")>
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:18080/Service1.asmx")>
         Public ReadOnly Property TorsaNo_au_com_valtatia_wstime_Service1() As String
             Get
                 Return CType(Me("TorsaNo_au_com_valtatia_wstime_Service1"), String)
