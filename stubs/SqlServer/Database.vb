@@ -119,10 +119,14 @@ Public Class Engine
         Catch ex As Exception
             Dim msg = ex.Message, num = If(TypeOf ex Is SqlError, CType(ex, SqlError).Number, 50000)
             msg = Regex.Replace(msg, "^SQLite Error \d+: '(.*)'\.$", "$1")
-            Dim m = Regex.Match(msg, "no such (column|table): ([\w.]+)")
+            Dim m = Regex.Match(msg, "(no such column|no such table|UNIQUE constraint failed): ([\w.]+)")
             If m.Success Then
-                num = If(m.Groups(1).Value = "column", 207, 208)
-                msg = If(num = 207, "Invalid column name '", "Invalid object name '") & m.Groups(2).Value.Split("."c).Last() & "'."
+                Dim name = m.Groups(2).Value.Split("."c)
+                Select Case m.Groups(1).Value
+                    Case "no such column" : num = 207 : msg = "Invalid column name '" & name.Last() & "'."
+                    Case "no such table" : num = 208 : msg = "Invalid object name '" & name.Last() & "'."
+                    Case Else : num = 2627 : msg = "Violation of PRIMARY KEY constraint. Cannot insert duplicate key in object 'dbo." & name(0) & "'."
+                End Select
             End If
             Console.Error.WriteLine("SQL error " & num & ": " & msg & vbLf & "  in: " & sql)
             w.Error(num, msg)

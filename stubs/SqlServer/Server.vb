@@ -27,8 +27,12 @@ Module Server
         Dim listener As New TcpListener(IPAddress.Any, port)
         listener.Start()
         If browserPort > 0 Then
-            Dim udp As New UdpClient(New IPEndPoint(IPAddress.Any, browserPort))
-            Call New Thread(Sub() Browser(udp, port)) With {.IsBackground = True}.Start()
+            Try
+                Dim udp As New UdpClient(New IPEndPoint(IPAddress.Any, browserPort))
+                Call New Thread(Sub() Browser(udp, port)) With {.IsBackground = True}.Start()
+            Catch ex As SocketException
+                Console.Error.WriteLine("SQL Browser not started (UDP port " & browserPort & "): " & ex.Message)
+            End Try
         End If
         Console.WriteLine("SQL Server stand-in listening on TCP port " & port & ", browser on UDP port " & browserPort & ", data in " & Path.GetFullPath(Engine.DataDir))
         Do
