@@ -294,7 +294,7 @@ Handles dg.InitializeRow
 
             If strKey = "Add" Then
 
-                gTransactionID = 0
+                gTransactionID = Guid.Empty
                 gblnLiveData = True
                 Dim frm As New frmTransactionAddEdit
                 frm.ShowDialog()
@@ -355,7 +355,7 @@ Handles dg.InitializeRow
 
 
             gblnLiveData = False
-            gTransactionID = 0
+            gTransactionID = Guid.Empty
             PopulateDataGrid()
 
         Catch ex As Exception
