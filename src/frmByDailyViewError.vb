@@ -744,7 +744,7 @@ Public Class frmByDailyViewError
                     ' The add dialog receives the contact and date only through these globals.
                     gContactID = dg.ActiveRow.Cells("ContactID").Value
                     gDate = dtDate.Value
-                    frm = New frmTransactionAddEdit
+                    frm = New frmTransactionUserAddEdit
                     frm.ShowDialog()
 
                     'reset the global variables
@@ -757,7 +757,7 @@ Public Class frmByDailyViewError
                     ' The edit dialog finds the clocking through gTransactionID, which is cleared
                     ' again once it closes.
                     gTransactionID = dg.ActiveRow.Cells("TransactionID").Value
-                    frm = New frmTransactionAddEdit
+                    frm = New frmTransactionUserAddEdit
                     frm.ShowDialog()
 
                     'reset the global variables

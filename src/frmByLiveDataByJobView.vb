@@ -296,7 +296,7 @@ Handles dg.InitializeRow
 
                 gTransactionID = Guid.Empty
                 gblnLiveData = True
-                Dim frm As New frmTransactionAddEdit
+                Dim frm As New frmTransactionUserAddEdit
                 frm.ShowDialog()
 
             ElseIf strKey = "Edit" Then
@@ -310,7 +310,7 @@ Handles dg.InitializeRow
                 ' edit, bounded by that contact's Start Shift and End Shift times on the row's
                 ' date.
                 If dg.ActiveRow.Cells("TransactionIsActive").Value Then
-                    Dim frm As New frmTransactionAddEdit
+                    Dim frm As New frmTransactionUserAddEdit
                     frm.ShowDialog()
                 Else
                     gDateStart = objApplicationDatabaseFunctions.TransactionGetDatetime(gContactID, dtDate, "Start Shift")

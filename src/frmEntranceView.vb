@@ -154,7 +154,7 @@ Public Class frmEntranceView
                     ' uses whatever value it holds once the dialog closes.
                     gContactID = 0
                     gDate = dtDate.Value
-                    frm = New frmTransactionAddEdit()
+                    frm = New frmTransactionUserAddEdit()
                     frm.ShowDialog()
                     gTimeSheetID = 0
                     objTimeSys.ReconcileTransactions(gContactID)

@@ -1,0 +1,50 @@
+''' <summary>
+''' The BackEnd main window: the explorer bar opens each office screen. The report screens are
+''' borderless and maximised, so they open one at a time inside this window; the add/edit screens
+''' open as dialogs.
+''' </summary>
+Public Class frmParent
+
+    Private Sub ShowChild(ByVal frm As Form)
+        For Each frmChild As Form In Me.MdiChildren
+            frmChild.Close()
+        Next
+        frm.MdiParent = Me
+        frm.Show()
+    End Sub
+
+    Private Sub ShowDialogForm(ByVal frm As Form)
+        frm.ShowDialog(Me)
+        frm.Dispose()
+    End Sub
+
+    Private Sub UltraExplorerBar1_ItemClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles UltraExplorerBar1.ItemClick
+        Select Case e.Item.Key
+            Case "frmByDailyReport" : ShowChild(New frmByDailyReport(Me))
+            Case "frmByDailyViewError" : ShowChild(New frmByDailyViewError(Me))
+            Case "frmByWeeklyView" : ShowChild(New frmByWeeklyView(Me))
+            Case "frmByPeriodReport" : ShowChild(New frmByPeriodReport(Me))
+            Case "frmByActualTimeReport" : ShowChild(New frmByActualTimeReport(Me))
+            Case "frmByJobsReport" : ShowChild(New frmByJobsReport(Me))
+            Case "frmByJobBreakDownReport" : ShowChild(New frmByJobBreakDownReport(Me))
+            Case "frmByLiveDataByJobView" : ShowChild(New frmByLiveDataByJobView(Me))
+            Case "frmContactsReport" : ShowChild(New frmContactsReport(Me))
+            Case "frmContactBioRegister" : ShowChild(New frmContactBioRegister(Me))
+            Case "frmEntranceView" : ShowChild(New frmEntranceView(Me))
+            Case "frmEditTime" : ShowChild(New frmEditTime(Me))
+            Case "frmDashboard" : ShowChild(New frmDashboard)
+            Case "frmContactAddEdit"
+                gContactID = 0
+                ShowDialogForm(New frmContactAddEdit)
+            Case "frmTransactionUserAddEdit"
+                gTransactionID = Guid.Empty
+                gContactID = 0
+                ShowDialogForm(New frmTransactionUserAddEdit)
+            Case "frmPaymentTypeAddEdit" : ShowDialogForm(New frmPaymentTypeAddEdit(Me))
+            Case "frmDigitalOutPutAddEdit" : ShowDialogForm(New frmDigitalOutPutAddEdit)
+            Case "frmLeaveViewGrid" : ShowDialogForm(New frmLeaveViewGrid(Now))
+            Case "frmSynch" : ShowDialogForm(New frmSynch)
+        End Select
+    End Sub
+
+End Class
