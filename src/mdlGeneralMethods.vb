@@ -109,6 +109,11 @@ Module mdlGeneralMethods
         For Each strPriviledge As String In New String() {"Administrator", "User", "Viewer"}
             InsertLookupIfMissing("xPriviledge", New String() {"PriviledgeName"}, New Object() {strPriviledge})
         Next
+        ' A new database has no user to log on with: it gets one Administrator, whose password the
+        ' README says to change at once.
+        If executescalarSQL("SELECT COUNT(*) FROM xUsers") = 0 Then
+            InsertLookupIfMissing("xUsers", New String() {"UserName", "UserPassword", "PriviledgeID", "UserIsActive"}, New Object() {"Administrator", "changeme", executescalarSQL("SELECT PriviledgeID FROM xPriviledge WHERE (PriviledgeName = 'Administrator')"), True})
+        End If
         For intOrder As Integer = 1 To 4
             InsertLookupIfMissing("tDigitalOutput", New String() {"TriggerOrder", "TriggerName", "TriggerState", "TriggerIsActive"}, New Object() {intOrder, "Output " & intOrder, False, False})
         Next
