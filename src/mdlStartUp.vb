@@ -277,7 +277,7 @@ Module mdlStartUp
                 ' config.
                 If clsAppConfigSettings.ReadSetting("DefaultPrinter") = Nothing Then
                     clsAppConfigSettings.WriteSetting("DefaultPrinter", "_")
-                    g_strDefaultPrinter = "-"
+                    g_strDefaultPrinter = "_"
                 Else
                     g_strDefaultPrinter = clsAppConfigSettings.ReadSetting("DefaultPrinter")
                 End If
