@@ -305,8 +305,9 @@ Public Class Engine
                     Dim v(r.FieldCount - 1) As Object
                     r.GetValues(v) : rows.Add(v)
                 End While
+                ' SQLite names a column that a bracketed join holds twice "Name:1"; SQL Server keeps "Name".
                 For n = 0 To r.FieldCount - 1
-                    Dim i = n, c As New TdsColumn With {.Name = r.GetName(i)}, table = TryCast(schema.Rows(i)("BaseTableName"), String), decl As String = Nothing
+                    Dim i = n, c As New TdsColumn With {.Name = Regex.Replace(r.GetName(i), ":\d+$", "")}, table = TryCast(schema.Rows(i)("BaseTableName"), String), decl As String = Nothing
                     Dim info As (Decl As String, Key As Boolean) = Nothing
                     If Not String.IsNullOrEmpty(table) AndAlso columns.TryGetValue(table & "." & CStr(schema.Rows(i)("BaseColumnName")), info) Then
                         decl = info.Decl : c.IsKey = info.Key : c.BaseName = CStr(schema.Rows(i)("BaseColumnName"))
