@@ -427,6 +427,8 @@ Public Class frmByActualTimeReport
 
         Call PopulateDataGrid()
 
+        ' The designer made no Send To item to hide: a missing item is passed over.
+        On Error Resume Next
         Select Case gPermission
 
             Case "Administrator"

@@ -150,6 +150,8 @@ Public Class frmByDailyReport
         ' Opens on the previous day.
         dtDate.Value = Now.AddDays(-1)
         PopulateDataGrid()
+        ' The designer made no Add or Edit item to hide: a missing item is passed over.
+        On Error Resume Next
         Select Case gPermission
             Case "Administrator"
 

@@ -647,6 +647,8 @@ Public Class frmByPeriodReport
             UltraExplorerBar1.Groups("By Weekly").Items("Print").Visible = False
         End If
         PopulateDataGrid()
+        ' The designer made no Send To item to hide: a missing item is passed over.
+        On Error Resume Next
         Select Case gPermission
             Case "Administrator"
 

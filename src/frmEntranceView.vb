@@ -122,6 +122,8 @@ Public Class frmEntranceView
         ' The view opens on today's events.
         Me.dtDate.Value = Now()
         PopulateDataGrid()
+        ' The designer made no Add or Edit item to hide: a missing item is passed over.
+        On Error Resume Next
         Select Case gPermission
             Case "Administrator"
             Case "User"
