@@ -168,7 +168,7 @@ Public Class frmByJobBreakDownReport
             ' The child rows use the same date range and suffix as the job query, so every child
             ' JobID has a parent row. The DataRelation below adds a foreign-key constraint, which
             ' fails on orphan rows.
-            Sql = "SELECT xContacts.ContactLastName, xContacts.ContactFirstName, tJobTimeSheet.JobTimeSheetStart, tJobTimeSheet.JobTimeSheetEnd, tJobTimeSheet.JobTimeSheetBreak, tJobTimeSheet.JobTimeSheetTotal, tJobTimeSheet.JobID, xContacts.ContactID " & _
+            Sql = "SELECT xContacts.ContactLastName, xContacts.ContactFirstName, tJobTimeSheet.JobTimeSheetStart, tJobTimeSheet.JobTimeSheetEnd, tJobTimeSheet.JobTimeSheetBreak, tJobTimeSheet.JobTimeSheetTotal, tJobTimeSheet.JobID, xContacts.ContactID, tJobTimeSheet.JobTimeSheetID " & _
                     "FROM tJobTimeSheet INNER JOIN tTimeSheet ON tJobTimeSheet.TimeSheetID = tTimeSheet.TimeSheetID INNER JOIN xContacts ON tTimeSheet.ContactID = xContacts.ContactID INNER JOIN tJobs ON tJobTimeSheet.JobID = tJobs.JobID " & _
                     "WHERE (tJobTimeSheet.JobTimeSheetStart BETWEEN CONVERT(DATETIME, '" & Format(dtFrom.Value, "yyyy-MM-dd") & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(dtTo.Value, "yyyy-MM-dd") & " 23:59:59', 102)) AND (tJobs.JobNumber LIKE '%" & strCarbon & "') " & _
                     "ORDER BY tJobTimeSheet.JobTimeSheetStart"
@@ -255,6 +255,7 @@ Public Class frmByJobBreakDownReport
 
         dg.DisplayLayout.Bands(1).Columns("JobID").Hidden = True
         dg.DisplayLayout.Bands(1).Columns("ContactID").Hidden = True
+        dg.DisplayLayout.Bands(1).Columns("JobTimeSheetID").Hidden = True
 
     End Sub
     Private Sub dg_InitializePrint(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CancelablePrintEventArgs) Handles dg.InitializePrint
