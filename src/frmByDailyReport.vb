@@ -408,7 +408,7 @@ Public Class frmByDailyReport
             ' One GetCSDataSet query runs per active contact.
             For k = 0 To dsNameAndNumber.Tables(0).Rows.Count - 1
 
-                If Not String.IsNullOrEmpty(dsNameAndNumber.Tables(0).Rows(k).Item("ContactEmployeeNumber")) Then
+                If Not String.IsNullOrEmpty(dsNameAndNumber.Tables(0).Rows(k).Item("ContactEmployeeNumber").ToString) Then
 
                     dsData = GetCSDataSet(dsNameAndNumber.Tables(0).Rows(k).Item("ContactEmployeeNumber"))
                     ' A single joined row, meaning one job or none, is copied with quarter-rounded
