@@ -4,7 +4,8 @@
 ' DataSet it receives and returns its row count, GetServerDateTime returns this machine's time.
 ' The tables live in its own data file. A wrong password gets a response without a result, which
 ' the proxy hands back as Nothing (0 for an upload).
-' Arguments: port (8080), password (""), data file (data/WsTime.xml beside the project).
+' Arguments: port (8080), password (""), data file (data/WsTime.xml beside the project, made from
+' SampleData.xml when it does not exist).
 Imports System.Data
 Imports System.IO
 Imports System.Net
@@ -45,6 +46,8 @@ Module WsTime
                     table.Columns.Add(strColumn.Split(":"c)(0), Type.GetType("System." & strColumn.Split(":"c)(1)))
                 Next
             Next
+            ' A new data file starts with the sample head-office rows of SampleData.xml.
+            dsStore.ReadXml(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "SampleData.xml"), XmlReadMode.IgnoreSchema)
             Save()
         End If
         dsStore.AcceptChanges()
