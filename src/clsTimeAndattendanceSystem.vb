@@ -101,8 +101,11 @@ Friend Class clsTimeAndattendanceSystem
     ''' True when the payment type of the contact with this code is SALARY.
     ''' </summary>
     Friend Function CheckSalary(ByVal strContactCode As String) As Boolean
-        Dim drPaymentType As DataRow = PaymentTypeRow("ContactCode", strContactCode)
-        Return drPaymentType IsNot Nothing AndAlso String.Equals(CStr(drPaymentType("PaymentTypeDescription")), "SALARY", StringComparison.OrdinalIgnoreCase)
+        Return IsSalary(PaymentTypeRow("ContactCode", strContactCode))
+    End Function
+
+    Private Function IsSalary(ByVal drPaymentType As DataRow) As Boolean
+        Return drPaymentType IsNot Nothing AndAlso String.Equals(drPaymentType("PaymentTypeDescription").ToString, "SALARY", StringComparison.OrdinalIgnoreCase)
     End Function
 
     ''' <summary>
@@ -195,9 +198,9 @@ Friend Class clsTimeAndattendanceSystem
 
     ''' <summary>
     ''' A shift runs from a Start Shift to the next End Shift; one left open writes nothing (a new
-    ''' Start Shift drops it). Breaks (Start Break to End Break) and jobs (Start Job to End Job, the next Start
-    ''' Job or the End Shift) count only inside a shift. The shifts that start in one working day
-    ''' make its one time-sheet row; an absent type on an End Shift marks the day with it.
+    ''' Start Shift drops it). Breaks (Start Break to End Break) and jobs (Start Job to End Job, the
+    ''' next Start Job or the End Shift) count only inside a shift. The shifts that start in one
+    ''' working day make its one time-sheet row; an absent type on an End Shift marks the day.
     ''' </summary>
     Private Sub ReconcileContact(ByVal lngContactID As Long, ByVal dtFrom As Date)
         Dim dtSentDays As New List(Of Date)
@@ -261,9 +264,8 @@ Friend Class clsTimeAndattendanceSystem
         Next
 
         Dim drPaymentType As DataRow = PaymentTypeRow("ContactID", lngContactID)
-        Dim blnSalary As Boolean = drPaymentType IsNot Nothing AndAlso String.Equals(CStr(drPaymentType("PaymentTypeDescription")), "SALARY", StringComparison.OrdinalIgnoreCase)
         For Each kvDay As KeyValuePair(Of Date, WorkingDay) In days
-            If Not dtSentDays.Contains(kvDay.Key) Then SaveWorkingDay(lngContactID, kvDay.Key, kvDay.Value, drPaymentType, blnSalary)
+            If Not dtSentDays.Contains(kvDay.Key) Then SaveWorkingDay(lngContactID, kvDay.Key, kvDay.Value, drPaymentType)
         Next
     End Sub
 
@@ -284,7 +286,7 @@ Friend Class clsTimeAndattendanceSystem
     '''   worked that day as sick or annual time. Nothing on the pay-rule screen sets RDO, so it is 0.
     ''' - A job row's break is the clocked break inside it; its total is its length less that.
     ''' </summary>
-    Private Sub SaveWorkingDay(ByVal lngContactID As Long, ByVal dtDay As Date, ByVal day As WorkingDay, ByVal drPaymentType As DataRow, ByVal blnSalary As Boolean)
+    Private Sub SaveWorkingDay(ByVal lngContactID As Long, ByVal dtDay As Date, ByVal day As WorkingDay, ByVal drPaymentType As DataRow)
         Dim strPrefix As String = DayPrefix(dtDay)
         Dim dblBreak As Double = 0
         For Each dtBreak() As Date In day.Breaks
@@ -304,7 +306,7 @@ Friend Class clsTimeAndattendanceSystem
 
         ' Minutes at the normal, 1.5x, 2x and 2.5x rates, then the other time.
         Dim dblRates(4) As Double
-        If drPaymentType Is Nothing OrElse blnSalary OrElse dblFix > 0 Then
+        If drPaymentType Is Nothing OrElse IsSalary(drPaymentType) OrElse dblFix > 0 Then
             dblRates(0) = dblWorked
         Else
             Dim dblLeft As Double = dblWorked
