@@ -183,7 +183,7 @@ Public Class Engine
     ' compare without case, as SQL Server's default collation does.
     Private Sub Table(toks As List(Of Tok))
         Dim i = 2
-        If toks(i).Is("dbo") Then i += 2
+        If toks(i).Text.Equals("dbo", StringComparison.OrdinalIgnoreCase) Then i += 2
         Dim name = toks(i).Text, defs As New List(Of List(Of Tok)), depth = 0
         Dim create = toks(0).Is("CREATE"), start = i + 2
         If Not create AndAlso Not toks(i + 1).Is("ADD") Then Exec(TSql.Translate(toks, Me)) : Return

@@ -128,9 +128,9 @@ Public Module TSql
         Dim o As New List(Of Tok), limits As New Dictionary(Of Integer, String), depth = 0, i = 0
         While i < src.Count
             Dim t = src(i), nx = If(i + 1 < src.Count, src(i + 1), New Tok("o"c, ""))
-            If t.Is("dbo") AndAlso nx.Text = "." Then
+            If t.Kind = "w"c AndAlso t.Text.Equals("dbo", StringComparison.OrdinalIgnoreCase) AndAlso nx.Text = "." Then
                 i += 2 : Continue While
-            ElseIf t.Is("INFORMATION_SCHEMA") AndAlso nx.Text = "." AndAlso i + 2 < src.Count Then
+            ElseIf t.Kind = "w"c AndAlso t.Text.Equals("INFORMATION_SCHEMA", StringComparison.OrdinalIgnoreCase) AndAlso nx.Text = "." AndAlso i + 2 < src.Count Then
                 o.Add(New Tok("w"c, "temp.info_" & src(i + 2).Text.ToLowerInvariant())) : i += 3 : Continue While
             ElseIf t.Kind = "p"c Then
                 o.Add(New Tok("w"c, If(t.Text.Equals("@@IDENTITY", StringComparison.OrdinalIgnoreCase), "last_insert_rowid()", t.Text.ToLowerInvariant())))
