@@ -1,7 +1,8 @@
 ' Stand-in for the head-office web service that au.com.valtatia.wstime.Service1 calls. It answers
-' SOAP 1.1 on 127.0.0.1 (namespace http://tempuri.org/): DownloadFromServer_<table> returns the
-' table as a DataSet (its XML schema followed by its diffgram), UploadToServer_<table> stores the
-' DataSet it receives and returns its row count, GetServerDateTime returns this machine's time.
+' SOAP 1.1 on 127.0.0.1, addressed as 127.0.0.1 or localhost (namespace http://tempuri.org/):
+' DownloadFromServer_<table> returns the table as a DataSet (its XML schema followed by its
+' diffgram), UploadToServer_<table> stores the DataSet it receives and returns its row count,
+' GetServerDateTime returns this machine's time.
 ' The tables live in its own data file. A wrong password gets a response without a result, which
 ' the proxy hands back as Nothing (0 for an upload).
 ' Arguments: port (8080), password (""), data file (data/WsTime.xml beside the project, made from
@@ -47,13 +48,14 @@ Module WsTime
                 Next
             Next
             ' A new data file starts with the sample head-office rows of SampleData.xml.
-            dsStore.ReadXml(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "SampleData.xml"), XmlReadMode.IgnoreSchema)
+            dsStore.ReadXml(Path.Combine(AppContext.BaseDirectory, "SampleData.xml"), XmlReadMode.IgnoreSchema)
             Save()
         End If
         dsStore.AcceptChanges()
 
         Dim listener As New HttpListener
         listener.Prefixes.Add("http://127.0.0.1:" & strPort & "/")
+        listener.Prefixes.Add("http://localhost:" & strPort & "/")
         listener.Start()
         Console.WriteLine("WsTime on port " & strPort & ", data " & Path.GetFullPath(strDataFile))
         Do
