@@ -350,7 +350,7 @@ Module mdlStartUp
     ''' current one.
     ''' </summary>
     Private Sub KillProces()
-        Dim ps As Process() = Process.GetProcesses()
+        Dim ps As Process() = Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
         For Each p As Process In ps
             If (p.ProcessName = Process.GetCurrentProcess.ProcessName) Then
                 If (Not p.Id = Process.GetCurrentProcess.Id) Then
