@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
-# Builds the program and its tests, starts the stand-ins the tests need (SQL Server on 1433), runs
+# Builds the program and its tests, starts the stand-ins the tests need (SQL Server on 1433, the
+# head-office web service on 18080 with the password TorsaNoTests and its sample rows), runs
 # the tests under Mono and Xvfb, and prints "N passed, N failed". Exits non-zero when a test fails.
 set -uo pipefail
 cd "$(dirname "$0")/.."
@@ -8,14 +9,18 @@ work=$(mktemp -d)
 
 dotnet build tests/TorsaNo.Tests -v q -nologo || exit 1
 dotnet build stubs/SqlServer -v q -nologo -o "$work/sqlserver" || exit 1
+dotnet build stubs/WsTime -v q -nologo -o "$work/wstime" || exit 1
 
 dotnet "$work/sqlserver/SqlServer.dll" --port 1433 --browser-port 0 --data "$work/data" > "$work/sqlserver.log" 2>&1 &
 pids=$!
+dotnet "$work/wstime/WsTime.dll" 18080 TorsaNoTests "$work/wstime.xml" > "$work/wstime.log" 2>&1 &
+pids="$pids $!"
 trap 'kill $pids 2>/dev/null; wait 2>/dev/null' EXIT
 until grep -q "listening on TCP port" "$work/sqlserver.log"; do sleep 0.5; done
+until grep -q "WsTime on port" "$work/wstime.log"; do sleep 0.5; done
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/TorsaNo.Tests/bin/Debug/TorsaNo.Tests.dll -parallel none -xml "$work/results.xml" | tee "$work/results.txt"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/TorsaNo.Tests/bin/Debug/TorsaNo.Tests.dll -parallel none ${TEST_FILTER:-} -xml "$work/results.xml" | tee "$work/results.txt"
 status=${PIPESTATUS[0]}
 
 total=$(grep -o 'total="[0-9]*"' "$work/results.xml" | head -1 | grep -o '[0-9]*')
