@@ -270,15 +270,15 @@ Public Class clsSerialRelayBoard
 
                 Application.DoEvents()
 
-                ' ReadExisting does not wait for a reply. It returns only what has already
-                ' arrived, which may be an empty string.
-                strData = commPort.ReadExisting
+                ' ReadByte waits up to ReadTimeout for the board's reply; a board that sends
+                ' nothing makes it throw, so this function returns False.
+                strData = Chr(commPort.ReadByte)
 
             End If
 
             commPort.Close()
-            ' Asc raises an ArgumentException on an empty string, so a board that sent nothing
-            ' makes this function return False.
+            ' Asc raises an ArgumentException on an empty string, so a port that could not be
+            ' opened makes this function return False.
             strData = Asc(strData)
             Return True
         Catch ex As Exception
