@@ -1,5 +1,5 @@
 ''' <summary>
-''' Dialog for adding or editing time records. gTransactionID &gt; 0 edits one existing
+''' Dialog for adding or editing time records. A gTransactionID other than Guid.Empty edits one existing
 ''' tTransactions row. Otherwise it adds a start/end pair of records for a shift, break or job.
 ''' </summary>
 Public Class frmTransactionUserAddEdit
@@ -29,7 +29,7 @@ Public Class frmTransactionUserAddEdit
         strSQL = "SELECT TransactionID, TransactionDateTime, TransactionTypeID, " & _
                         "TransactionIsActive, TransactionDate, TransactionComment, TransactionIsImported, ContactID " & _
                  "FROM tTransactions " & _
-                  "WHERE(TransactionID = " & gTransactionID & ") "
+                  "WHERE(TransactionID = '" & gTransactionID.ToString & "') "
         dsSource = returnSQLDataset(strSQL, "tTransactions", "")
         If dsSource.Tables(0).Rows.Count > 0 Then
             ' The description returned here must match a row from tTransactionTypes, which is what
@@ -140,7 +140,7 @@ Public Class frmTransactionUserAddEdit
         dsSource = returnSQLDataset(strSQL, "tTransactionTypes", "")
 
         Try
-            If gTransactionID > 0 Then
+            If gTransactionID <> Guid.Empty Then
                 cmbAction.DataSource = dsSource
                 cmbAction.ValueMember = "TransactionTypeDescription"
                 cmbAction.DisplayMember = "TransactionTypeDescription"
@@ -327,9 +327,9 @@ Public Class frmTransactionUserAddEdit
             Dim strSQL As String
             Dim intResult As Long
 
-            If gTransactionID > 0 Then
+            If gTransactionID <> Guid.Empty Then
                 ' Edit mode matches the full type names because PopulateCombo binds cmbAction to
-                ' tTransactionTypes descriptions when gTransactionID > 0. Add mode instead matches
+                ' tTransactionTypes descriptions when gTransactionID is set. Add mode instead matches
                 ' the short names "Shift", "Break" and "Job" from the in-memory list. The Case
                 ' strings must match whichever list is bound.
                 Select Case cmbAction.Value
@@ -376,7 +376,7 @@ Public Class frmTransactionUserAddEdit
                             "TransactionIsActive = 1, " & _
                             "TransactionDate = CONVERT(DATETIME, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "', 102), " & _
                             "TransactionComment = 'Edit-data' " & _
-                         "WHERE(TransactionID = " & gTransactionID & ")"
+                         "WHERE(TransactionID = '" & gTransactionID.ToString & "')"
                 intResult = nonquerySQL(strSQL)
                 ' The dialog closes only when exactly one row was updated. Otherwise it stays open
                 ' with no message.
@@ -392,31 +392,31 @@ Public Class frmTransactionUserAddEdit
                         StartTransactionDate = Format(dtDate.Value, "dd/MM/yyyy") & " " & Format(CDate(SQLTime), "HH:mm:ss")
                         ' A new shift is stored as two records: the start from the start combos,
                         ' then the end from the end combos.
-                        Dim intID As Long = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.Start_Shift, 0)
+                        Dim intID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.Start_Shift, 0)
 
                         TypeID = oAttenSystem.TransactionTypeGetID("End Shift")
                         SQLTime = cmbHoursEnd.Value & ":" & cmbMinsEnd.Value
                         StartTransactionDate = Format(dtDate.Value, "dd/MM/yyyy") & " " & Format(CDate(SQLTime), "HH:mm:ss")
-                        Dim intEndID As Long = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.End_Shift, 0)
+                        Dim intEndID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.End_Shift, 0)
 
                     Case "Break"
                         EndTypeID = oAttenSystem.TransactionTypeGetID("Start Break")
                         SQLTime = cmbHours.Value & ":" & cmbMinutes.Value
                         StartTransactionDate = Format(dtDate.Value, "dd/MM/yyyy") & " " & Format(CDate(SQLTime), "HH:mm:ss")
-                        Dim intID As Long = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.Start_Break, 0)
+                        Dim intID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.Start_Break, 0)
 
                         TypeID = oAttenSystem.TransactionTypeGetID("End Break")
                         SQLTime = cmbHoursEnd.Value & ":" & cmbMinsEnd.Value
                         StartTransactionDate = Format(dtDate.Value, "dd/MM/yyyy") & " " & Format(CDate(SQLTime), "HH:mm:ss")
 
-                        Dim intEndID As Long = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.End_Break, 0)
+                        Dim intEndID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.End_Break, 0)
 
                     Case "Job"
                         EndTypeID = oAttenSystem.TransactionTypeGetID("Start Job")
                         SQLTime = cmbHours.Value & ":" & cmbMinutes.Value
                         StartTransactionDate = Format(dtDate.Value, "dd/MM/yyyy") & " " & Format(CDate(SQLTime), "HH:mm:ss")
 
-                        Dim intID As Long = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.Start_Job, 0)
+                        Dim intID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.Start_Job, 0)
                         ' Both the start record and the end record are linked to the same gJobID.
                         ' gJobID is set through btnSelect or read back in PopulateForm.
                         Call SaveJobTransactionLink(gJobID, intID, StartTransactionDate)
@@ -425,7 +425,7 @@ Public Class frmTransactionUserAddEdit
                         SQLTime = cmbHoursEnd.Value & ":" & cmbMinsEnd.Value
                         StartTransactionDate = Format(dtDate.Value, "dd/MM/yyyy") & " " & Format(CDate(SQLTime), "HH:mm:ss")
 
-                        Dim intEndID As Long = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.End_Job, 0)
+                        Dim intEndID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.End_Job, 0)
                         Call SaveJobTransactionLink(gJobID, intEndID, StartTransactionDate)
 
                     ' Any other action value saves nothing.
