@@ -41,20 +41,27 @@ Public Class frmEntranceParent
 
     Private Sub axBioPlugIn_OnIdentification(ByVal sender As Object, ByVal data As M2SYS.BioPlugIn.OnIdentificationEventArgs) Handles axBioPlugIn.OnIdentification
         Try
-            Dim lngContactID As Long = 0
-            Dim strComment As String = CheckEntry(data.Result, Now, lngContactID)
-            LogEntrance(lngContactID, strComment)
-            lblResult.Text = strComment
-            lblResult.ForeColor = If(strComment = "Valid entry.", Color.Green, Color.Red)
-            lblName.Text = ""
-            If lngContactID > 0 Then
-                Dim drContact As DataRow = clsxContacts.GetDataRow(lngContactID)
-                lblName.Text = drContact("ContactFirstName") & " " & drContact("ContactLastName")
-            End If
-            If strComment = "Valid entry." Then OpenDoor(lngContactID)
+            Admit(data.Result)
         Catch ex As Exception
             lblResult.Text = "Entrance error - " & ex.Message
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Decides one scanner result, logs and shows it, and opens the door for a valid entry.
+    ''' </summary>
+    Friend Sub Admit(ByVal strResult As String)
+        Dim lngContactID As Long = 0
+        Dim strComment As String = CheckEntry(strResult, Now, lngContactID)
+        LogEntrance(lngContactID, strComment)
+        lblResult.Text = strComment
+        lblResult.ForeColor = If(strComment = "Valid entry.", Color.Green, Color.Red)
+        lblName.Text = ""
+        If lngContactID > 0 Then
+            Dim drContact As DataRow = clsxContacts.GetDataRow(lngContactID)
+            lblName.Text = drContact("ContactFirstName") & " " & drContact("ContactLastName")
+        End If
+        If strComment = "Valid entry." Then OpenDoor(lngContactID)
     End Sub
 
     ''' <summary>

@@ -5,6 +5,9 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 export LANG=en_AU.UTF-8 MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1
 work=$(mktemp -d)
+# Mono's SerialPort opens the relay-board tests' pseudo-terminals only with this config (README: RelayBoard).
+sed '/dll="MonoPosixHelper"/i <dllmap dll="MonoPosixHelper" os="!windows"><dllentry dll="libc.so.6" name="set_signal" target="abs"/></dllmap>' /etc/mono/config > "$work/mono-pty.config"
+export MONO_CONFIG="$work/mono-pty.config"
 
 dotnet build tests/TorsaNo.Tests -v q -nologo || exit 1
 dotnet build stubs/SqlServer -v q -nologo -o "$work/sqlserver" || exit 1
