@@ -18,6 +18,9 @@ Public Class Engine
     Private schemaVersion As Long = -1
     Private ReadOnly columns As New Dictionary(Of String, (Decl As String, Key As Boolean))(StringComparer.OrdinalIgnoreCase)
     Private ReadOnly textColumns As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+    ' How often each database was dropped: a connection still on a dropped file opens the database anew.
+    Private Shared ReadOnly Drops As New Concurrent.ConcurrentDictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+    Private dropsSeen As Integer
 
     Private Shared Function PathOf(name As String) As String
         Return Path.Combine(DataDir, name.ToLowerInvariant() & ".db")
@@ -46,7 +49,7 @@ Public Class Engine
         db.Open()
         db.CreateFunction("tsql_convert", New Func(Of Object(), Object)(AddressOf TSql.Convert), True)
         db.CreateFunction("tsql_now", Function() TSql.DateText(DateTime.Now))
-        DbName = name : schemaVersion = -1
+        DbName = name : schemaVersion = -1 : dropsSeen = Drops.GetOrAdd(name, 0)
         Exec("CREATE TEMP VIEW info_tables AS SELECT '" & name & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name COLLATE NOCASE AS TABLE_NAME, 'BASE TABLE' AS TABLE_TYPE " &
              "FROM main.sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%' AND name <> '__coltypes'")
         Exec("CREATE TEMP VIEW info_columns AS SELECT '" & name & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE NOCASE AS TABLE_NAME, " &
@@ -71,7 +74,7 @@ Public Class Engine
     Public Sub Reset()
         tran?.Rollback() : tran = Nothing
         fmtOnly = False : browse = False
-        If DbName <> loginDb Then Use(loginDb)
+        If DbName <> loginDb OrElse Drops.GetOrAdd(DbName, 0) <> dropsSeen Then Use(loginDb)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -89,6 +92,7 @@ Public Class Engine
 
     ''' <summary>TransMgrReq: 5 begin, 7 commit, 8 rollback.</summary>
     Public Sub Transaction(request As Integer, w As TdsWriter)
+        If Drops.GetOrAdd(DbName, 0) <> dropsSeen Then Use(DbName)
         Select Case request
             Case 5
                 If tran IsNot Nothing Then Throw New SqlError(8509, "A transaction is already open on this connection.")
@@ -110,6 +114,7 @@ Public Class Engine
         If Verbose Then Console.WriteLine("[" & DbName & "] " & sql & If(p.Count > 0, "  -- " & String.Join(", ", p.Select(Function(kv) kv.Key & "=" & System.Convert.ToString(kv.Value, CultureInfo.InvariantCulture))), ""))
         Dim done As Byte = If(inProc, &HFF, &HFD), outer = (fmtOnly, browse)
         Try
+            If Drops.GetOrAdd(DbName, 0) <> dropsSeen Then Use(DbName)
             Dim stmts = TSql.Split(TSql.Lex(sql))
             For i = 0 To stmts.Count - 1
                 Statement(stmts(i), w, done, If(inProc OrElse i < stmts.Count - 1, 1, 0))
@@ -163,6 +168,7 @@ Public Class Engine
             ElseIf toks(0).Is("DROP") Then
                 If Not File.Exists(PathOf(name)) Then Throw New SqlError(3701, "Cannot drop the database '" & name & "', because it does not exist or you do not have permission.")
                 If name.Equals(DbName, StringComparison.OrdinalIgnoreCase) Then Throw New SqlError(3702, "Cannot drop database """ & name & """ because it is currently in use.")
+                Drops.AddOrUpdate(name, 1, Function(k, n) n + 1)
                 For Each f In {"", "-wal", "-shm"}
                     File.Delete(PathOf(name) & f)
                 Next

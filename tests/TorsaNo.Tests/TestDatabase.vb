@@ -4,7 +4,8 @@ Imports TorsaNo
 
 ''' <summary>
 ''' Makes the test database of the tests' ConnectionString afresh from the program's create-tables
-''' script, adds the columns the program adds at start-up and seeds its look-up rows, once per run.
+''' script, adds the columns and the entrance log that the program adds at start-up and seeds its
+''' look-up rows, once per run.
 ''' </summary>
 Public Class TestDatabase
 
@@ -26,6 +27,10 @@ Public Class TestDatabase
             clsGeneralMethods.SQLAddFieldToTable("tPaymentType", "PaymentType" & strDay & "PaidBreak", clsGeneralMethods.DataType._Numeric, 2)
             clsGeneralMethods.SQLAddFieldToTable("tPaymentType", "PaymentType" & strDay & "FixTime", clsGeneralMethods.DataType._Numeric, 2)
         Next
+        clsGeneralMethods.SQLCreateTable("tEntranceLogging")
+        clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "ContactID", clsGeneralMethods.DataType._Numeric, 2)
+        clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "EntranceLoggingDateTime", clsGeneralMethods.DataType._DateTime, 2)
+        clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "EntranceLoggingComment", clsGeneralMethods.DataType._String, 2)
         InsertProgramRequiredLookupData()
     End Sub
 
