@@ -113,6 +113,13 @@ Partial Public Class frmContactAddEdit
 
 #Region ""
 
+    ''' <summary>
+    ''' The payment type chosen here is the one frmPaymentTypeAddEdit opens for editing.
+    ''' </summary>
+    Private Sub cmbPaymentType_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPaymentType.ValueChanged
+        gPaymentTypeID = Val(cmbPaymentType.Value)
+    End Sub
+
     Private Sub cmbPaymentType_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbPaymentType.InitializeLayout
         Me.cmbPaymentType.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.None
         Me.cmbPaymentType.DisplayLayout.Bands(0).Columns("PaymentTypeID").Hidden = True

@@ -23,6 +23,96 @@ Partial Public Class frmPaymentTypeAddEdit
     End Sub
 
     ''' <summary>
+    ''' Fills the form with the payment type lngID, read with every column SaveData writes.
+    ''' </summary>
+    Private Sub PopulateForm()
+        Dim ds As New DataSet
+        Using cn As New SqlClient.SqlConnection(gConnectionString)
+            Dim cmd As New SqlClient.SqlCommand("SELECT * FROM tPaymentType WHERE (PaymentTypeID = @PaymentTypeID)", cn)
+            cmd.Parameters.Add("@PaymentTypeID", SqlDbType.Decimal).Value = lngID
+            Dim da As New SqlClient.SqlDataAdapter(cmd)
+            da.Fill(ds, "tPaymentType")
+        End Using
+        If ds.Tables(0).Rows.Count = 0 Then
+            lngID = 0
+            Exit Sub
+        End If
+        Dim dr As DataRow = ds.Tables(0).Rows(0)
+        txtDescription.Text = dr("PaymentTypeDescription").ToString
+        txtMYOB.Text = dr("PaymentTypeMYOBPayroll").ToString
+        txtNormal.Text = dr("PaymentTypeNormalHours").ToString
+        txtHalf.Text = dr("PaymentTypeOneHalf").ToString
+        txtTwo.Text = dr("PaymentTypeTwo").ToString
+        txtTwoHalf.Text = dr("PaymentTypeTwoHalf").ToString
+        txtDefaultBreak.Text = dr("PaymentTypeDefaultBreak").ToString
+        txtBreakApply.Text = dr("PaymentTypeBreakApply").ToString
+        txtSatNormal.Text = dr("PaymentTypeSatNormal").ToString
+        txtSatOneHalf.Text = dr("PaymentTypeSatOneHalf").ToString
+        txtSatTwo.Text = dr("PaymentTypeSatTwo").ToString
+        txtSatTwoHalf.Text = dr("PaymentTypeSatTwoHalf").ToString
+        txtSatDefaultBreak.Text = dr("PaymentTypeSatDefaultBreak").ToString
+        txtSatBreakApply.Text = dr("PaymentTypeSatBreakApply").ToString
+        txtSunNormal.Text = dr("PaymentTypeSunNormal").ToString
+        txtSunOneHalf.Text = dr("PaymentTypeSunOneHalf").ToString
+        txtSunTwo.Text = dr("PaymentTypeSunTwo").ToString
+        txtSunTwoHalf.Text = dr("PaymentTypeSunTwoHalf").ToString
+        txtSunDefaultBreak.Text = dr("PaymentTypeSunDefaultBreak").ToString
+        txtSunBreakApply.Text = dr("PaymentTypeSunBreakApply").ToString
+        txtPublicNormal.Text = dr("PaymentTypePubNormal").ToString
+        txtPublicOneHalf.Text = dr("PaymentTypePubOneHalf").ToString
+        txtPublicTwo.Text = dr("PaymentTypePubTwo").ToString
+        txtPublicTwoHalf.Text = dr("PaymentTypePubTwoHalf").ToString
+        txtPublicDefaultBreak.Text = dr("PaymentTypePubDefaultBreak").ToString
+        txtPublicBreakApply.Text = dr("PaymentTypePubBreakApply").ToString
+        txtFriNormal.Text = dr("PaymentTypeFriNormal").ToString
+        txtFriOneHalf.Text = dr("PaymentTypeFriOneHalf").ToString
+        txtFriTwo.Text = dr("PaymentTypeFriTwo").ToString
+        txtFriTwoHalf.Text = dr("PaymentTypeFriTwoHalf").ToString
+        txtFriDefaultBreak.Text = dr("PaymentTypeFriDefaultBreak").ToString
+        txtFriBreakApply.Text = dr("PaymentTypeFriBreakApply").ToString
+        txtPaidBreak.Text = dr("PaymentTypePaidBreak").ToString
+        txtFriPaidBreak.Text = dr("PaymentTypeFriPaidBreak").ToString
+        txtSatPaidBreak.Text = dr("PaymentTypeSatPaidBreak").ToString
+        txtSunPaidBreak.Text = dr("PaymentTypeSunPaidBreak").ToString
+        txtPubPaidBreak.Text = dr("PaymentTypePubPaidBreak").ToString
+        txtFixHours.Text = dr("PaymentTypeFixTime").ToString
+        txtFriFixHours.Text = dr("PaymentTypeFriFixTime").ToString
+        txtSatFixHours.Text = dr("PaymentTypeSatFixTime").ToString
+        txtSunFixHours.Text = dr("PaymentTypeSunFixTime").ToString
+        txtPubFixHours.Text = dr("PaymentTypePubFixTime").ToString
+        chkCompulsory.Checked = Not dr("PaymentTypeIsCompulsory") Is DBNull.Value AndAlso CBool(dr("PaymentTypeIsCompulsory"))
+        chkSatCompulsory.Checked = Not dr("PaymentTypeSatIsCompulsory") Is DBNull.Value AndAlso CBool(dr("PaymentTypeSatIsCompulsory"))
+        chkSunCompulsory.Checked = Not dr("PaymentTypeSunIsCompulsory") Is DBNull.Value AndAlso CBool(dr("PaymentTypeSunIsCompulsory"))
+        chkPublicCompulsory.Checked = Not dr("PaymentTypePubIsCompulsory") Is DBNull.Value AndAlso CBool(dr("PaymentTypePubIsCompulsory"))
+        chkFriCompulsory.Checked = Not dr("PaymentTypeFriIsCompulsory") Is DBNull.Value AndAlso CBool(dr("PaymentTypeFriIsCompulsory"))
+    End Sub
+
+    ''' <summary>
+    ''' gPaymentTypeID (the payment type last chosen on the contact screen) is edited, and used once:
+    ''' the next opening adds a new payment type unless one is chosen again.
+    ''' </summary>
+    Private Sub frmPaymentTypeAddEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        lngID = gPaymentTypeID
+        gPaymentTypeID = 0
+        If lngID > 0 Then PopulateForm()
+        Me.Text = If(lngID > 0, "Payment Type - Edit", "Payment Type - Add")
+    End Sub
+
+    ''' <summary>
+    ''' Save checks the data and saves it unless the required description is blank; SaveData closes
+    ''' the form once the row is written.
+    ''' </summary>
+    Private Sub UltraExplorerBar1_ItemClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles UltraExplorerBar1.ItemClick
+        Select Case e.Item.Key
+            Case "Save"
+                CheckData()
+                If Not String.IsNullOrEmpty(txtDescription.Text) Then SaveData()
+            Case "Cancel"
+                Me.Close()
+        End Select
+    End Sub
+
+    ''' <summary>
     ''' Warns when the description is blank and writes "0" into every empty rate, break, paid break
     ''' and fixed hours box for all five day types. It returns nothing, and the zero filling below
     ''' still runs after the warning, so a caller learns of a blank description only through the
