@@ -1,5 +1,5 @@
 ''' <summary>
-''' Dialog for adding or editing time records. A gTransactionID other than Guid.Empty edits one existing
+''' Dialog for adding or editing time records. A set gTransactionID edits one existing
 ''' tTransactions row. Otherwise it adds a start/end pair of records for a shift, break or job.
 ''' </summary>
 Public Class frmTransactionUserAddEdit
