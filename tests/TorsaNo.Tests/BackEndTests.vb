@@ -127,7 +127,7 @@ Public Class BackEndTests
                 frm.dtToDate.Value = m_dtMonday.AddDays(6)
                 frm.btnSearch.PerformClick()
                 ' Band 1, the contacts under their department.
-                Dim rows = CType(frm.dg.DataSource, DataSet).Tables(1).Rows.Cast(Of DataRow).Where(Function(r) m_strSampleCodes.Contains(CStr(r("Code")))).ToArray()
+                Dim rows = CType(frm.dg.DataSource, DataSet).Tables(1).Rows.Cast(Of DataRow).Where(Function(r) m_strSampleCodes.Contains(r("Code").ToString)).ToArray()
                 Assert.Equal(New String() {"1003 40 0 0", "1001 39 1.75 0", "1002 32 3 2"}, rows.Select(Function(r) r("Code") & " " & r("Normal Hours") & " " & r("1.5") & " " & r("2")).ToArray())
             End Using
         Finally
@@ -162,7 +162,7 @@ Public Class BackEndTests
             frm.dtTo.Value = m_dtMonday.AddDays(6)
             frm.btnSearch.PerformClick()
             ' Band 1, the people's time on the job in minutes: Ann's five mornings less a 15 minute break.
-            Dim drJob As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("Number")) = "4001CS")
+            Dim drJob As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("Number").ToString = "4001CS")
             Assert.Equal(New String() {"Lee 285", "Lee 285", "Lee 285", "Lee 285", "Lee 285", "Smith 300"}, drJob.GetChildRows("View").Select(Function(r) r("ContactLastName") & " " & CDec(r("JobTimeSheetTotal")).ToString("0")).ToArray())
         End Using
     End Sub
@@ -185,7 +185,7 @@ Public Class BackEndTests
         nonquerySQL("IF NOT EXISTS (SELECT * FROM PERSON WHERE PERSONID = N'" & lngContactID & "') INSERT INTO PERSON (PERSONID, REGISTRATIONNO, STATUS) VALUES (N'" & lngContactID & "', " & lngContactID & ", N'Active')")
         Using frm As frmContactsReport = Shown(New frmContactsReport())
             ' Band 1, the contacts under their company.
-            Dim drCompany As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("CompanyCode")) = "SAMPLE")
+            Dim drCompany As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("CompanyCode").ToString = "SAMPLE")
             Assert.Equal(New String() {"1001 Not Registered", "1002 Not Registered", "1003 Registered"}, drCompany.GetChildRows(drCompany.Table.ChildRelations(0)).Select(Function(r) r("ContactCode") & " " & r("PERSONID")).OrderBy(Function(x) x).ToArray())
         End Using
     End Sub
