@@ -413,7 +413,7 @@ Public Class frmByWeeklyView
                 If (TimeSheetDS.Tables(0).Rows.Count > 0) Then
                     rd("Code") = TimeSheetDS.Tables(0).Rows(0).Item("Code")
                     rd("Name") = TimeSheetDS.Tables(0).Rows(0).Item("Name")
-                    intACTStatr = TimeSheetDS.Tables(0).Rows(0).Item("PaymentTypeID")
+                    intACTStatr = intPaymentType
                 Else
                     rd("Code") = GetUserDs.Tables(0).Rows(Index).Item("Code")
                     rd("Name") = GetUserDs.Tables(0).Rows(Index).Item("Name")

@@ -228,11 +228,13 @@ Public Class frmContactsReport
 
                 ' The LEFT OUTER JOINs keep contacts that have no PERSON or tContactOptions row;
                 ' those come back as nulls. A contact matching several PERSON or tContactOptions
-                ' rows appears once per match.
+                ' rows appears once per match. Like the company query, it leaves out companies
+                ' without a company type, so every contact row has its company in the parent table.
                 sSQL = "SELECT xCompanies.CompanyID, xContacts.ContactCode, xContacts.ContactFirstName, xContacts.ContactLastName, tContactOptions.ContactRFiDCode," _
                 & " PERSON.PERSONID, tContactOptions.ContactStartTimeMon, tContactOptions.ContactStartTimeTues, tContactOptions.ContactStartTimeWed," _
                 & " tContactOptions.ContactStartTimeThurs, tContactOptions.ContactStartTimeFri, tContactOptions.ContactStartTimeSat, tContactOptions.ContactStartTimeSun" _
                 & " FROM xCompanies INNER JOIN xContacts ON xCompanies.CompanyID = xContacts.CompanyID" _
+                & " INNER JOIN xCompanyTypes ON xCompanies.CompanyTypeID = xCompanyTypes.CompanyTypeID" _
                 & " LEFT OUTER JOIN PERSON ON xContacts.ContactID = PERSON.REGISTRATIONNO" _
                 & " LEFT OUTER JOIN tContactOptions ON xContacts.ContactID = tContactOptions.ContactID" _
                 & " WHERE(xCompanies.CompanyIsActive = 1)"

@@ -23,7 +23,7 @@ until grep -q "listening on TCP port" "$work/sqlserver.log"; do sleep 0.5; done
 until grep -q "WsTime on port" "$work/wstime.log"; do sleep 0.5; done
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/TorsaNo.Tests/bin/Debug/TorsaNo.Tests.dll -parallel none ${TEST_FILTER:-} -xml "$work/results.xml" | tee "$work/results.txt"
+timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/TorsaNo.Tests/bin/Debug/TorsaNo.Tests.dll -parallel none ${TEST_FILTER:-} -xml "$work/results.xml" | tee "$work/results.txt"
 status=${PIPESTATUS[0]}
 
 total=$(grep -o 'total="[0-9]*"' "$work/results.xml" | head -1 | grep -o '[0-9]*')
