@@ -24,8 +24,11 @@ setting() {
 }
 
 # SQL Server stand-in on 1433, with its browser on UDP 1434 so the first run reaches <machine>\CYROFEN.
+dotnet build stubs/SqlServer -v q -nologo -o "$run/sqlserver" || exit 1
+if [ "${SAMPLE:-}" = 1 ]; then
+    dotnet "$run/sqlserver/SqlServer.dll" --data stubs/SqlServer/data --load TorsaNo "src/SQL Scripts/SampleData.sql" || exit 1
+fi
 if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
-    dotnet build stubs/SqlServer -v q -nologo -o "$run/sqlserver" || exit 1
     dotnet "$run/sqlserver/SqlServer.dll" --data stubs/SqlServer/data > "$run/sqlserver.log" 2>&1 &
     pids="$pids $!"
     until grep -q "listening on TCP port" "$run/sqlserver.log"; do sleep 0.5; done
@@ -36,7 +39,7 @@ case "$mode" in
     BackEnd)
         # The head-office web service that Synchronise calls, with its sample rows.
         dotnet build stubs/WsTime -v q -nologo -o "$run/wstime" || exit 1
-        dotnet "$run/wstime/WsTime.dll" 18080 "${TORSANO_WEB_PASSWORD:-TorsaNo}" "$run/wstime.xml" > "$run/wstime.log" 2>&1 &
+        dotnet "$run/wstime/WsTime.dll" 18080 TorsaNo "$run/wstime.xml" > "$run/wstime.log" 2>&1 &
         pids="$pids $!"
         ;;
     Operator|Entrance)

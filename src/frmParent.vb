@@ -34,7 +34,17 @@ Public Class frmParent
             Case "frmEditTime" : ShowChild(New frmEditTime(Me))
             Case "frmDashboard" : ShowChild(New frmDashboard)
             Case "frmContactAddEdit"
+                ' The contact chosen in the open contacts report is edited; with its company chosen
+                ' instead, a new contact is added to that company.
                 gContactID = 0
+                For Each frmReport As frmContactsReport In Me.MdiChildren.OfType(Of frmContactsReport)()
+                    If frmReport.dg.ActiveRow IsNot Nothing Then
+                        gCompanyID = frmReport.dg.ActiveRow.Cells("CompanyID").Value
+                        If frmReport.dg.ActiveRow.Band.Index = 1 Then
+                            gContactID = clsxContacts.GetDataRow(New SqlClient.SqlParameter("@CompanyID", gCompanyID), New SqlClient.SqlParameter("@ContactCode", frmReport.dg.ActiveRow.Cells("ContactCode").Value))("ContactID")
+                        End If
+                    End If
+                Next
                 ShowDialogForm(New frmContactAddEdit)
             Case "frmTransactionUserAddEdit"
                 gTransactionID = Guid.Empty

@@ -1,6 +1,7 @@
 -- Sample data for trying the BackEnd (run after the create-tables script): an Employer company
 -- with three employees, a payment type, three jobs, the week of Monday 7 December 2026 of
--- clockings and a user of each permission (user name = password: manager, clerk, viewer).
+-- clockings, a user of each permission (user name = password: manager, clerk, viewer) and the
+-- web password of start.sh's head-office stand-in.
 -- The look-ups it uses are added when missing; reconciliation at the BackEnd's start makes the
 -- time sheets from the clockings.
 IF NOT EXISTS (SELECT * FROM tTransactionTypes WHERE TransactionTypeDescription = 'Start Shift') INSERT INTO tTransactionTypes (TransactionTypeDescription, TransactionTypeIsActive, TransactionTypeDate) VALUES ('Start Shift', 1, '2026-12-01T00:00:00')
@@ -163,3 +164,4 @@ SELECT '5a3e0000-0000-4000-8000-000000000097', '2026-12-12T12:00:00', N'4001CS'
 GO
 INSERT INTO tEntranceLogging (EntranceLoggingID, ContactID, EntranceLoggingDateTime, EntranceLoggingComment) VALUES ('5a3e0000-0000-4000-9000-000000000001', (SELECT ContactID FROM xContacts WHERE ContactCode = N'1001'), '2026-12-07T06:58:10', N'Valid entry.'), ('5a3e0000-0000-4000-9000-000000000002', (SELECT ContactID FROM xContacts WHERE ContactCode = N'1002'), '2026-12-07T06:27:45', N'Valid entry.'), ('5a3e0000-0000-4000-9000-000000000003', (SELECT ContactID FROM xContacts WHERE ContactCode = N'1003'), '2026-12-07T07:59:30', N'Logged in outside defined time period.'), ('5a3e0000-0000-4000-9000-000000000004', 0, '2026-12-07T09:12:05', N'Identification failed.')
 GO
+INSERT INTO tConfiguration (ConfigurationKey, ConfigurationValue, ConfigurationDescription) VALUES ('WebPassword', 'TorsaNo', 'Head office web service password')

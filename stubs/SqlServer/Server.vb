@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft SQL Server (SQL Server can't run here): a TDS 7.4 server on TCP that keeps its
 ' databases in SQLite files, and a SQL Server Browser on UDP that resolves named instances to it.
 ' Usage: dotnet run --project stubs/SqlServer [-- --port 1433] [--browser-port 1434] [--data stubs/SqlServer/data]
+'        [--load <database> <script file>]  (runs the script's batches in the database, then ends)
 Imports System.Globalization
 Imports System.IO
 Imports System.Net
@@ -12,7 +13,7 @@ Module Server
     Sub Main(args As String())
         CultureInfo.DefaultThreadCurrentCulture = CultureInfo.InvariantCulture
         CultureInfo.CurrentCulture = CultureInfo.InvariantCulture
-        Dim port = 1433, browserPort = 1434
+        Dim port = 1433, browserPort = 1434, load As String() = Nothing
         Engine.DataDir = Path.Combine("stubs", "SqlServer", "data")
         For i = 0 To args.Length - 2
             Select Case args(i)
@@ -20,10 +21,20 @@ Module Server
                 Case "--browser-port" : browserPort = CInt(args(i + 1))
                 Case "--data" : Engine.DataDir = args(i + 1)
                 Case "--verbose" : Engine.Verbose = args(i + 1) = "1"
+                Case "--load" : load = {args(i + 1), args(i + 2)}
             End Select
         Next
         Directory.CreateDirectory(Engine.DataDir)
         If Not File.Exists(Path.Combine(Engine.DataDir, "master.db")) Then Engine.Create("master")
+        If load IsNot Nothing Then
+            Using engine As New Engine
+                engine.Use(load(0))
+                For Each part In Text.RegularExpressions.Regex.Split(File.ReadAllText(load(1)), "^\s*GO\s*$", Text.RegularExpressions.RegexOptions.Multiline)
+                    If Not engine.Batch(part, New Dictionary(Of String, Object), New TdsWriter, False) Then Environment.Exit(1)
+                Next
+            End Using
+            Return
+        End If
         Dim listener As New TcpListener(IPAddress.Any, port)
         listener.Start()
         If browserPort > 0 Then
