@@ -67,3 +67,5 @@ case "$mode" in
 esac
 
 (cd "$app" && mono TorsaNo.exe)
+# Restart (on the restart screen) goes on in a new process: the stand-ins stay until it ends too.
+while pgrep -f "mono .*TorsaNo\.exe$" > /dev/null; do sleep 2; done

@@ -498,7 +498,7 @@ Public Class frmByDailyReport
                                 NewRow("Employee_Number") = dsData.Tables(0).Rows(j).Item("Employee_Number")
                                 NewRow("Employee_Name") = dsData.Tables(0).Rows(0).Item("Employee")
                                 NewRow("Job_Code") = dsData.Tables(0).Rows(j).Item("Job_Code")
-                                NewRow("Job_Description") = dsData.Tables(0).Rows(0).Item("JobDescription")
+                                NewRow("Job_Description") = dsData.Tables(0).Rows(j).Item("JobDescription")
                                 NewRow("Employment_Code") = dsData.Tables(0).Rows(j).Item("Employment_Code")
                                 NewRow("Date_Worked") = dsData.Tables(0).Rows(j).Item("Date_Worked")
                                 ' This row takes all the Normal, Half and Double still unassigned
@@ -525,7 +525,7 @@ Public Class frmByDailyReport
                                 NewRow("Employee_Number") = dsData.Tables(0).Rows(j).Item("Employee_Number")
                                 NewRow("Employee_Name") = dsData.Tables(0).Rows(0).Item("Employee")
                                 NewRow("Job_Code") = dsData.Tables(0).Rows(j).Item("Job_Code")
-                                NewRow("Job_Description") = dsData.Tables(0).Rows(0).Item("JobDescription")
+                                NewRow("Job_Description") = dsData.Tables(0).Rows(j).Item("JobDescription")
                                 NewRow("Employment_Code") = dsData.Tables(0).Rows(j).Item("Employment_Code")
                                 NewRow("Date_Worked") = dsData.Tables(0).Rows(j).Item("Date_Worked")
                                 NewRow("Normal") = dblNormal
@@ -548,7 +548,7 @@ Public Class frmByDailyReport
                                 NewRow("Employee_Number") = dsData.Tables(0).Rows(j).Item("Employee_Number")
                                 NewRow("Employee_Name") = dsData.Tables(0).Rows(0).Item("Employee")
                                 NewRow("Job_Code") = dsData.Tables(0).Rows(j).Item("Job_Code")
-                                NewRow("Job_Description") = dsData.Tables(0).Rows(0).Item("JobDescription")
+                                NewRow("Job_Description") = dsData.Tables(0).Rows(j).Item("JobDescription")
                                 NewRow("Employment_Code") = dsData.Tables(0).Rows(j).Item("Employment_Code")
                                 NewRow("Date_Worked") = dsData.Tables(0).Rows(j).Item("Date_Worked")
                                 NewRow("Normal") = dblNormal
@@ -570,7 +570,7 @@ Public Class frmByDailyReport
                                 NewRow("Employee_Number") = dsData.Tables(0).Rows(j).Item("Employee_Number")
                                 NewRow("Employee_Name") = dsData.Tables(0).Rows(0).Item("Employee")
                                 NewRow("Job_Code") = dsData.Tables(0).Rows(j).Item("Job_Code")
-                                NewRow("Job_Description") = dsData.Tables(0).Rows(0).Item("JobDescription")
+                                NewRow("Job_Description") = dsData.Tables(0).Rows(j).Item("JobDescription")
                                 NewRow("Employment_Code") = dsData.Tables(0).Rows(j).Item("Employment_Code")
                                 NewRow("Date_Worked") = dsData.Tables(0).Rows(j).Item("Date_Worked")
                                 ' The whole net job time counts as normal, and the remaining

@@ -432,12 +432,12 @@ Partial Public Class frmContactAddEdit
     End Function
 
     ''' <summary>
-    ''' Nothing and DBNull give an empty string. Otherwise CLng rounds halves to even, so 2.5 gives
-    ''' 2 and 3.5 gives 4. The invariant culture keeps the digits free of group separators, and text
-    ''' that is not numeric throws InvalidCastException.
+    ''' Nothing and DBNull give NULL, so a combo left empty is stored as no value. Otherwise CLng
+    ''' rounds halves to even, so 2.5 gives 2 and 3.5 gives 4. The invariant culture keeps the
+    ''' digits free of group separators, and text that is not numeric throws InvalidCastException.
     ''' </summary>
     Private Function SqlNumber(ByVal objValue As Object) As String
-        If objValue Is Nothing OrElse IsDBNull(objValue) Then Return ""
+        If objValue Is Nothing OrElse IsDBNull(objValue) Then Return "NULL"
         Return CLng(objValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 

@@ -4,7 +4,7 @@
 Namespace Global.Infragistics.Win.UltraWinExplorerBar
 
     Public Class UltraExplorerBar
-        Inherits Control
+        Inherits ScrollableControl
         Implements ISupportInitialize
         Private ReadOnly _hits As New List(Of KeyValuePair(Of Rectangle, UltraExplorerBarItem))
 
@@ -13,6 +13,7 @@ Namespace Global.Infragistics.Win.UltraWinExplorerBar
         Public Sub New()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw, True)
             Groups = New UltraExplorerBarGroupsCollection(Me)
+            AutoScroll = True
         End Sub
 
         Public ReadOnly Property Groups As UltraExplorerBarGroupsCollection
@@ -27,7 +28,7 @@ Namespace Global.Infragistics.Win.UltraWinExplorerBar
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            Dim g = e.Graphics, y = 0, th = Font.Height
+            Dim g = e.Graphics, y = AutoScrollPosition.Y, th = Font.Height
             g.Clear(SystemColors.ControlLight)
             _hits.Clear()
             Using bold As New Font(Font, FontStyle.Bold)
@@ -50,6 +51,13 @@ Namespace Global.Infragistics.Win.UltraWinExplorerBar
                     Next
                 Next
             End Using
+            ' Items that don't fit scroll into view.
+            If AutoScrollMinSize.Height <> y - AutoScrollPosition.Y Then AutoScrollMinSize = New Size(0, y - AutoScrollPosition.Y)
+        End Sub
+
+        Protected Overrides Sub OnScroll(se As ScrollEventArgs)
+            MyBase.OnScroll(se)
+            Invalidate()
         End Sub
 
         Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
