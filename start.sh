@@ -17,7 +17,7 @@ dotnet build src -v q -nologo || exit 1
 # Sets an appSettings key of the program's config.
 setting() {
     if grep -q "key=\"$1\"" "$app/TorsaNo.exe.config"; then
-        sed -i "s|<add key=\"$1\" value=\"[^\"]*\" />|<add key=\"$1\" value=\"$2\" />|" "$app/TorsaNo.exe.config"
+        sed -i "s|<add key=\"$1\"[^>]*/>|<add key=\"$1\" value=\"$2\" />|" "$app/TorsaNo.exe.config"
     else
         sed -i "s|</appSettings>|  <add key=\"$1\" value=\"$2\" />\n  </appSettings>|" "$app/TorsaNo.exe.config"
     fi
