@@ -209,22 +209,13 @@ Friend Class clsApplicationDatabaseFunctions
     End Function
 
     ''' <summary>
-    ''' The fixed hours of the payment type for the day of dtDate: the public holiday column on a
-    ''' public holiday, else the Fri, Sat or Sun column, else the Monday to Thursday one.
+    ''' The fixed hours of the payment type for the day of dtDate, from the columns that rule that
+    ''' day (public holiday, Fri, Sat, Sun or Monday to Thursday).
     ''' </summary>
     Friend Function PaymentTypeGetFixHours(ByVal intPaymentTypeID As Integer, ByVal dtDate As Date) As Double
-        Dim strColumn As String
-        If CLng(GetScalar("SELECT COUNT(*) FROM tPublicHolidays WHERE (PublicHolidayIsActive = 1) AND (@Day BETWEEN PublicHolidayDateTime AND PublicHolidayEndDateTime)", Parameter("@Day", dtDate.Date))) > 0 Then
-            strColumn = "PaymentTypePubFixTime"
-        Else
-            Select Case dtDate.DayOfWeek
-                Case DayOfWeek.Friday : strColumn = "PaymentTypeFriFixTime"
-                Case DayOfWeek.Saturday : strColumn = "PaymentTypeSatFixTime"
-                Case DayOfWeek.Sunday : strColumn = "PaymentTypeSunFixTime"
-                Case Else : strColumn = "PaymentTypeFixTime"
-            End Select
-        End If
-        Dim objHours As Object = GetScalar("SELECT " & strColumn & " FROM tPaymentType WHERE (PaymentTypeID = @PaymentTypeID)", Parameter("@PaymentTypeID", intPaymentTypeID))
+        Dim objTimeSystem As New clsTimeAndattendanceSystem
+        objTimeSystem.LoadPublicHolidays()
+        Dim objHours As Object = GetScalar("SELECT PaymentType" & objTimeSystem.DayPrefix(dtDate) & "FixTime FROM tPaymentType WHERE (PaymentTypeID = @PaymentTypeID)", Parameter("@PaymentTypeID", intPaymentTypeID))
         If objHours Is Nothing Then Return 0
         Return CDbl(objHours)
     End Function

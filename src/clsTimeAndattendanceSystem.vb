@@ -165,7 +165,7 @@ Friend Class clsTimeAndattendanceSystem
     ''' The payment type columns that rule the working day: "Pub" on a public holiday, else "Fri",
     ''' "Sat", "Sun" or "" for Monday to Thursday.
     ''' </summary>
-    Private Function DayPrefix(ByVal dtDay As Date) As String
+    Friend Function DayPrefix(ByVal dtDay As Date) As String
         For Each drHoliday As DataRow In m_dtPublicHolidays.Rows
             Dim dtEnd As Object = If(drHoliday(1) Is DBNull.Value, drHoliday(0), drHoliday(1))
             If dtDay.Date >= CDate(drHoliday(0)).Date AndAlso dtDay.Date <= CDate(dtEnd).Date Then Return "Pub"

@@ -16,8 +16,6 @@ Public Class BackEndData
         Dim dbTest As New TestDatabase
         If m_blnLoaded Then Exit Sub
         m_blnLoaded = True
-        ' The weekly view reads this column, which the program adds at its start.
-        clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactIsShowTimeSheet", clsGeneralMethods.DataType._Bit, 2)
         For Each strBatch As String In Regex.Split(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SQL Scripts", "SampleData.sql")), "^GO\s*$", RegexOptions.Multiline)
             If strBatch.Trim <> "" Then nonquerySQL(strBatch)
         Next

@@ -63,12 +63,6 @@ Public Class EditingTests
         Dim clsDB As New clsApplicationDatabaseFunctions
         Dim strCode As String = Guid.NewGuid.ToString("N").Substring(0, 10)
         Dim lngPaymentTypeID As Long = executescalarSQL("INSERT INTO tPaymentType (PaymentTypeDescription) VALUES ('Contact test'); select scope_identity()")
-        ' The columns the program adds to tContactOptions at start-up.
-        For Each strDay As String In New String() {"Mon", "Tues", "Wed", "Thurs", "Fri", "Sat", "Sun"}
-            clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactEntryStart" & strDay, clsGeneralMethods.DataType._String, 2)
-            clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactEntryEnd" & strDay, clsGeneralMethods.DataType._String, 2)
-        Next
-        clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactIsShowTimeSheet", clsGeneralMethods.DataType._Bit, 2)
         gCompanyID = NewEmployer()
         gContactID = 0
         Using frm As New frmContactAddEdit

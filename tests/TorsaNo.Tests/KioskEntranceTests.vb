@@ -13,20 +13,6 @@ Public Class KioskEntranceTests
 
     Private Shared ReadOnly m_strDays() As String = {"Sun", "Mon", "Tues", "Wed", "Thurs", "Fri", "Sat"}
 
-    ''' <summary>
-    ''' The columns and table the program adds at start-up for the Entrance.
-    ''' </summary>
-    Public Sub New()
-        For Each strDay As String In m_strDays
-            clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactEntryStart" & strDay, clsGeneralMethods.DataType._String, 2)
-            clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactEntryEnd" & strDay, clsGeneralMethods.DataType._String, 2)
-        Next
-        clsGeneralMethods.SQLCreateTable("tEntranceLogging")
-        clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "ContactID", clsGeneralMethods.DataType._Numeric, 2)
-        clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "EntranceLoggingDateTime", clsGeneralMethods.DataType._DateTime, 2)
-        clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "EntranceLoggingComment", clsGeneralMethods.DataType._String, 2)
-    End Sub
-
     Private Shared Function NewContact(ByVal blnIsActive As Boolean, Optional ByRef strCode As String = "") As Long
         strCode = Guid.NewGuid.ToString("N").Substring(0, 10)
         Return executescalarSQL("INSERT INTO xContacts (ContactCode, ContactFirstName, ContactLastName, ContactIsActive) VALUES ('" & strCode & "', 'Kim', 'Test', " & If(blnIsActive, 1, 0) & "); select scope_identity()")

@@ -27,6 +27,11 @@ Public Class TestDatabase
             clsGeneralMethods.SQLAddFieldToTable("tPaymentType", "PaymentType" & strDay & "PaidBreak", clsGeneralMethods.DataType._Numeric, 2)
             clsGeneralMethods.SQLAddFieldToTable("tPaymentType", "PaymentType" & strDay & "FixTime", clsGeneralMethods.DataType._Numeric, 2)
         Next
+        For Each strDay As String In New String() {"Mon", "Tues", "Wed", "Thurs", "Fri", "Sat", "Sun"}
+            clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactEntryStart" & strDay, clsGeneralMethods.DataType._String, 2)
+            clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactEntryEnd" & strDay, clsGeneralMethods.DataType._String, 2)
+        Next
+        clsGeneralMethods.SQLAddFieldToTable("tContactOptions", "ContactIsShowTimeSheet", clsGeneralMethods.DataType._Bit, 2)
         clsGeneralMethods.SQLCreateTable("tEntranceLogging")
         clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "ContactID", clsGeneralMethods.DataType._Numeric, 2)
         clsGeneralMethods.SQLAddFieldToTable("tEntranceLogging", "EntranceLoggingDateTime", clsGeneralMethods.DataType._DateTime, 2)
