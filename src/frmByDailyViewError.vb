@@ -748,6 +748,7 @@ Public Class frmByDailyViewError
                     frm.ShowDialog()
 
                     'reset the global variables
+                    gDate = Nothing
                     gTimeSheetID = 0
                     ' Runs after the dialog closes, so the contact's clockings are reconciled
                     ' including any new one.

@@ -158,6 +158,7 @@ Public Class frmEntranceView
                     gDate = dtDate.Value
                     frm = New frmTransactionUserAddEdit()
                     frm.ShowDialog()
+                    gDate = Nothing
                     gTimeSheetID = 0
                     objTimeSys.ReconcileTransactions(gContactID)
                 Case "Edit"

@@ -50,6 +50,9 @@ Public Class frmParent
                 gTransactionID = Guid.Empty
                 gContactID = 0
                 ShowDialogForm(New frmTransactionUserAddEdit)
+                ' The dialog leaves the saved contact in gContactID; that contact's time sheets follow.
+                Dim objTimeSys As New clsTimeAndattendanceSystem
+                objTimeSys.ReconcileTransactions(gContactID, "")
             Case "frmPaymentTypeAddEdit" : ShowDialogForm(New frmPaymentTypeAddEdit(Me))
             Case "frmDigitalOutPutAddEdit" : ShowDialogForm(New frmDigitalOutPutAddEdit)
             Case "frmLeaveViewGrid" : ShowDialogForm(New frmLeaveViewGrid(Now))

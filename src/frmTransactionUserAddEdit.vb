@@ -19,7 +19,7 @@ Public Class frmTransactionUserAddEdit
 
     ''' <summary>
     ''' Loads the record for gTransactionID if it exists and locks the fields that may not change.
-    ''' Otherwise it prepares a new entry for today.
+    ''' Otherwise it prepares a new entry for the caller's day.
     ''' </summary>
     Private Sub PopulateForm()
 
@@ -65,16 +65,18 @@ Public Class frmTransactionUserAddEdit
                 cmbJob.Value = gJobID
             End If
         Else
-            ' A contact already chosen by the caller is preselected and locked.
-            If gContactID > 0 Then
+            ' A contact already chosen by the caller is preselected and locked. Live Data adds
+            ' for any contact, whatever gContactID still holds.
+            If gContactID > 0 And Not gblnLiveData Then
                 cmbEmployer.Value = gContactID
                 cmbEmployer.Enabled = False
             Else
                 cmbEmployer.Enabled = True
             End If
 
-            ' New records are always dated today. Only the times can be changed.
-            dtDate.Value = Now
+            ' New records are dated on the caller's day (gDate), else today. Only the times can be
+            ' changed.
+            dtDate.Value = If(gDate = Nothing, Now, gDate)
             dtDate.Enabled = False
             dtTime.Value = Now
         End If

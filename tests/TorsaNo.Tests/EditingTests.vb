@@ -54,6 +54,28 @@ Public Class EditingTests
         Return executescalarSQL("INSERT INTO xContacts (ContactCode, ContactFirstName, ContactLastName, ContactIsActive, CompanyID) VALUES ('" & strCode & "', 'Tom', 'Hale', 1, " & NewEmployer() & "); select scope_identity()")
     End Function
 
+    ''' <summary>
+    ''' Runs the action and fills in the add dialog it opens: a shift of the contact from 09:00 to
+    ''' 17:00. Returns whether the dialog left the employee open to choose.
+    ''' </summary>
+    Private Shared Function AddShift(ByVal action As Action, ByVal lngContactID As Long) As Boolean
+        Dim blnEmployerOpen As Boolean
+        Using tmrDialog As New Timer With {.Interval = 200}
+            AddHandler tmrDialog.Tick, Sub()
+                                           For Each frmAdd As frmTransactionUserAddEdit In Application.OpenForms.OfType(Of frmTransactionUserAddEdit)().ToList()
+                                               blnEmployerOpen = frmAdd.cmbEmployer.Enabled
+                                               frmAdd.cmbEmployer.Value = lngContactID
+                                               frmAdd.cmbAction.Value = "Shift"
+                                               frmAdd.cmbHours.Value = "09"
+                                               frmAdd.btnSave.PerformClick()
+                                           Next
+                                       End Sub
+            tmrDialog.Start()
+            action()
+        End Using
+        Return blnEmployerOpen
+    End Function
+
     Private Shared Function NewJob(ByVal strNumber As String, ByVal blnActive As Boolean, ByVal blnComplete As Boolean) As Long
         Return executescalarSQL("INSERT INTO tJobs (JobNumber, JobCode, JobDescription, JobIsActive, JobIsComplete) VALUES ('" & strNumber & "', '" & strNumber & "', 'Editing job', " & Math.Abs(CInt(blnActive)) & ", " & Math.Abs(CInt(blnComplete)) & "); select scope_identity()")
     End Function
@@ -260,6 +282,40 @@ Public Class EditingTests
         End Using
         Assert.Equal(Today.AddHours(9), Row("SELECT TransactionDateTime FROM tTransactions WHERE (ContactID = " & lngContactID & ")")(0))
         gTransactionID = Guid.Empty
+    End Sub
+
+    <Fact>
+    Public Sub DailyErrorsAddsTheMissingShiftOnItsDayAndReconcilesIt()
+        Dim lngContactID As Long = NewContact("")
+        Dim dtDay As Date = m_dtDay.AddDays(-7)
+        SaveTransactionRecord(lngContactID, dtDay.AddHours(7), acAction.Start_Shift, 0)
+        Using frm As New frmByDailyViewError
+            frm.Show()
+            frm.dtDate.Value = dtDay
+            frm.btnSearch.PerformClick()
+            frm.dg.ActiveRow = frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CLng(r.Cells("ContactID").Value) = lngContactID)
+            Assert.False(AddShift(Sub() ClickItem(frm.UltraExplorerBar1, "Add"), lngContactID))
+        End Using
+        Assert.Equal(dtDay.AddHours(9), Row("SELECT TimeSheetStartTime FROM tTimeSheet WHERE (ContactID = " & lngContactID & ")")(0))
+    End Sub
+
+    <Fact>
+    Public Sub TheMainWindowAndLiveDataAddTodayForAnyContactAndTheMainWindowReconciles()
+        Dim lngMainID As Long = NewContact("")
+        Using frmMain As New frmParent
+            frmMain.Show()
+            Assert.True(AddShift(Sub() ClickItem(frmMain.UltraExplorerBar1, "frmTransactionUserAddEdit"), lngMainID))
+        End Using
+        Assert.Equal(Today.AddHours(9), Row("SELECT TimeSheetStartTime FROM tTimeSheet WHERE (ContactID = " & lngMainID & ")")(0))
+
+        ' Live Data's Edit leaves its contact in gContactID.
+        gContactID = lngMainID
+        Dim lngLiveID As Long = NewContact("")
+        Using frmLive As New frmByLiveDataByJobView
+            frmLive.Show()
+            Assert.True(AddShift(Sub() ClickItem(frmLive.UltraExplorerBar1, "Add"), lngLiveID))
+        End Using
+        Assert.Equal(Today.AddHours(17), Row("SELECT MAX(TransactionDateTime) FROM tTransactions WHERE (ContactID = " & lngLiveID & ")")(0))
     End Sub
 
 End Class
