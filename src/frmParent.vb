@@ -51,8 +51,7 @@ Public Class frmParent
                 gContactID = 0
                 ShowDialogForm(New frmTransactionUserAddEdit)
                 ' The dialog leaves the saved contact in gContactID; that contact's time sheets follow.
-                Dim objTimeSys As New clsTimeAndattendanceSystem
-                objTimeSys.ReconcileTransactions(gContactID, "")
+                Call New clsTimeAndattendanceSystem().ReconcileTransactions(gContactID)
             Case "frmPaymentTypeAddEdit" : ShowDialogForm(New frmPaymentTypeAddEdit(Me))
             Case "frmDigitalOutPutAddEdit" : ShowDialogForm(New frmDigitalOutPutAddEdit)
             Case "frmLeaveViewGrid" : ShowDialogForm(New frmLeaveViewGrid(Now))

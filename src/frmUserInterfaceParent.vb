@@ -170,8 +170,7 @@ Public Class frmUserInterfaceParent
         gContactID = 0
         Dim frm As New frmTransactionUserAddEdit
         frm.ShowDialog()
-        Dim objTimeSys As New clsTimeAndattendanceSystem
-        objTimeSys.ReconcileTransactions(gContactID, "")
+        Call New clsTimeAndattendanceSystem().ReconcileTransactions(gContactID)
     End Sub
 
     Private Sub btnAlarm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAlarm.Click

@@ -23,28 +23,6 @@ Public Class EditingTests
         GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(bar, New Object() {New MouseEventArgs(MouseButtons.Left, 1, rcItem.X + 2, rcItem.Y + 2, 0)})
     End Sub
 
-    ''' <summary>
-    ''' Runs the action and returns the text of every message box it opened, each closed at once.
-    ''' </summary>
-    Private Shared Function Messages(ByVal action As Action) As List(Of String)
-        Dim lstMessages As New List(Of String)
-        Using tmrMessages As New Timer With {.Interval = 200}
-            AddHandler tmrMessages.Tick, Sub()
-                                             For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                                                 lstMessages.Add(CStr(frmOpen.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmOpen)))
-                                                 frmOpen.Close()
-                                             Next
-                                         End Sub
-            tmrMessages.Start()
-            action()
-        End Using
-        Return lstMessages
-    End Function
-
-    Private Shared Function Row(ByVal strSQL As String) As DataRow
-        Return returnSQLDataset(strSQL, "Row", "").Tables(0).Rows(0)
-    End Function
-
     Private Shared Function NewEmployer() As Long
         Return executescalarSQL("INSERT INTO xCompanies (CompanyTypeID, CompanyName, CompanyIsActive) SELECT CompanyTypeID, 'Editing Pty Ltd', 1 FROM xCompanyTypes WHERE (CompanyTypeName = 'Employer'); select scope_identity()")
     End Function

@@ -30,21 +30,8 @@ Public Class SynchTests
         Call New clsApplicationDatabaseFunctions().ConfigurationInsert("WebPassword", strPassword, "Head office web service password")
 
         Dim frm As New frmSynch
-        Using tmrMessages As New Timer With {.Interval = 200}
-            AddHandler tmrMessages.Tick, Sub()
-                                             For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                                                 lstMessages.Add(CStr(If(frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(frmOpen), frmOpen.Text)))
-                                                 frmOpen.Close()
-                                             Next
-                                         End Sub
-            tmrMessages.Start()
-            frm.Synchronise()
-        End Using
+        lstMessages.AddRange(Messages(AddressOf frm.Synchronise))
         Return frm
-    End Function
-
-    Private Shared Function Row(ByVal strSQL As String) As DataRow
-        Return returnSQLDataset(strSQL, "Row", "").Tables(0).Rows(0)
     End Function
 
     <Fact>

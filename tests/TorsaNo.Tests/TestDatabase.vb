@@ -1,5 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports TorsaNo
 
 ''' <summary>
@@ -40,3 +42,33 @@ Public Class TestDatabase
     End Sub
 
 End Class
+
+''' <summary>
+''' What the tests of the screens share.
+''' </summary>
+Public Module TestHelpers
+
+    ''' <summary>
+    ''' Runs the action and returns the text of every modal window it opened (a message box's
+    ''' message, else the window's caption), each closed at once.
+    ''' </summary>
+    Public Function Messages(ByVal action As Action) As List(Of String)
+        Dim lstMessages As New List(Of String)
+        Using tmrMessages As New Timer With {.Interval = 200}
+            AddHandler tmrMessages.Tick, Sub()
+                                             For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                                                 lstMessages.Add(CStr(If(frmOpen.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(frmOpen), frmOpen.Text)))
+                                                 frmOpen.Close()
+                                             Next
+                                         End Sub
+            tmrMessages.Start()
+            action()
+        End Using
+        Return lstMessages
+    End Function
+
+    Public Function Row(ByVal strSQL As String) As DataRow
+        Return returnSQLDataset(strSQL, "Row", "").Tables(0).Rows(0)
+    End Function
+
+End Module
