@@ -11,8 +11,9 @@ Partial Public Class frmSynch
     End Sub
 
     ''' <summary>
-    ''' Downloads the head office's tables in order, with the web password kept in tConfiguration
-    ''' (key WebPassword). lblStatus ends with the outcome; lblMsg keeps the error, if any.
+    ''' Uploads the clockings and job links not yet sent, then downloads the head office's tables
+    ''' in order, with the web password kept in tConfiguration (key WebPassword). lblStatus ends
+    ''' with the outcome; lblMsg keeps the error, if any.
     ''' </summary>
     Friend Sub Synchronise()
         lblMsg.Text = ""
@@ -20,6 +21,17 @@ Partial Public Class frmSynch
             ws = New au.com.valtatia.wstime.Service1
             strWebPassword = clstConfiguration.GetValue("WebPassword")
 
+            UpLoadtTransactions()
+            UpLoadtlnkJobTransactions()
+            DownLoadtConfiguration()
+            DownLoadtDigitalOutput()
+            DownLoadtPublicHolidays()
+            DownLoadtTransactionTypes()
+            DownLoadxAddressTypes()
+            DownLoadxCompanyTypes()
+            DownLoadxCountries()
+            DownLoadxDepartment()
+            DownLoadxPostcodes()
             DownLoadxStatus()
             DownLoadxSuburbs()
             DownLoadxCompanies()
@@ -38,6 +50,188 @@ Partial Public Class frmSynch
         Else
             lblStatus.Text = "Synchronisation failed."
         End If
+    End Sub
+
+#End Region
+
+#Region " Upload "
+
+    ''' <summary>
+    ''' Sends the clockings not yet sent and, when the service takes them all, marks them sent.
+    ''' </summary>
+    Private Sub UpLoadtTransactions()
+        Dim ds As DataSet = clstTransactions.GetDataSet()
+        For Each drSent As DataRow In ds.Tables(0).Select("TransactionsIsSent IS NOT NULL")
+            ds.Tables(0).Rows.Remove(drSent)
+        Next
+        If ds.Tables(0).Rows.Count = 0 Then Exit Sub
+
+        lblStatus.Text = "Uploading Transactions..."
+        Application.DoEvents()
+        If ws.UploadToServer_tTransactions(strWebPassword, ds) = ds.Tables(0).Rows.Count Then
+            clstTransactions.UpdateStatus(True)
+        Else
+            lblMsg.Text = "Error - Uploading Transactions..."
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Sends the job links not yet sent and, when the service takes them all, marks them sent.
+    ''' </summary>
+    Private Sub UpLoadtlnkJobTransactions()
+        Dim objLinks As New clstlnkJobTransactions
+        ' An empty parameter list calls the overload that reads the links not yet sent.
+        Dim ds As DataSet = objLinks.GetDataSet(New SqlParameter() {})
+        If ds.Tables(0).Rows.Count = 0 Then Exit Sub
+
+        lblStatus.Text = "Uploading Job Transactions..."
+        Application.DoEvents()
+        If ws.UploadToServer_tlnkJobTransactions(strWebPassword, ds) = ds.Tables(0).Rows.Count Then
+            objLinks.UpdateStatus(True)
+        Else
+            lblMsg.Text = "Error - Uploading Job Transactions..."
+        End If
+    End Sub
+
+#End Region
+
+#Region " Look-ups "
+
+    ''' <summary>
+    ''' Brings a downloaded look-up table in as DownLoadxStatus does: Nothing from the service is an
+    ''' error in lblMsg, an empty table changes nothing, and each row goes through saveRow (Check,
+    ''' then Insert or Update); a failing row is reported in a message box and skipped.
+    ''' </summary>
+    Private Sub DownLoadRows(ByVal sTableName As String, ByVal ds As DataSet, ByVal saveRow As Action(Of DataRow))
+        If ds Is Nothing Then
+            lblMsg.Text = "Error - Downloading " & sTableName & "..."
+            Application.DoEvents()
+            Exit Sub
+        End If
+        If ds.Tables(0).Rows.Count = 0 Then Exit Sub
+
+        lblStatus.Text = "Downloading " & sTableName & "..."
+        ProgressBar1.Minimum = 0
+        ProgressBar1.Maximum = ds.Tables(0).Rows.Count
+        ProgressBar1.Value = 0
+        ProgressBar1.Refresh()
+        Application.DoEvents()
+
+        For Each drRow As DataRow In ds.Tables(0).Rows
+            Try
+                ProgressBar1.PerformStep()
+                Application.DoEvents()
+                saveRow(drRow)
+            Catch ex As Exception
+                MessageBox.Show("DownLoad" & ds.Tables(0).TableName & " - " & ex.Message)
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A column's value, Nothing for NULL, for the helpers' optional values.
+    ''' </summary>
+    Private Shared Function SynchOptional(ByVal objValue As Object) As Object
+        Return If(objValue Is DBNull.Value, Nothing, objValue)
+    End Function
+
+    Private Sub DownLoadtConfiguration()
+        DownLoadRows("Configuration", ws.DownloadFromServer_tConfiguration(strWebPassword), _
+            Sub(r)
+                If String.IsNullOrEmpty(ConfigurationCheck(r(0))) Then
+                    ConfigurationInsert(r(0), r(1), r(2), SynchOptional(r(3)))
+                Else
+                    ConfigurationUpdate(r(0), r(1), r(2), SynchOptional(r(3)))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadtDigitalOutput()
+        DownLoadRows("Digital Outputs", ws.DownloadFromServer_tDigitalOutput(strWebPassword, True), _
+            Sub(r)
+                If String.IsNullOrEmpty(DigitalOutputCheck(r(0))) Then
+                    DigitalOutputInsert(r(0), r(1), r(2), r(3), r(4))
+                Else
+                    DigitalOutputUpdate(r(0), r(1), r(2), r(3), r(4))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadtPublicHolidays()
+        DownLoadRows("Public Holidays", ws.DownloadFromServer_tPublicHolidays(strWebPassword), _
+            Sub(r)
+                If String.IsNullOrEmpty(PublicHolidayCheck(r(0))) Then
+                    PublicHolidaysInsert(r(0), r(1), r(2), r(3), r(4), SynchOptional(r(5)), SynchOptional(r(6)), SynchOptional(r(7)))
+                Else
+                    PublicHolidaysUpdate(r(0), r(1), r(2), r(3), r(4), SynchOptional(r(5)), SynchOptional(r(6)), SynchOptional(r(7)))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadtTransactionTypes()
+        DownLoadRows("Transaction Types", ws.DownloadFromServer_tTransactionTypes(strWebPassword, True), _
+            Sub(r)
+                If String.IsNullOrEmpty(TransactionTypesCheck(r(0))) Then
+                    TransactionTypesInsert(r(0), r(1), r(2), r(3))
+                Else
+                    TransactionTypesUpdate(r(0), r(1), r(2), r(3))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadxAddressTypes()
+        DownLoadRows("Address Types", ws.DownloadFromServer_xAddressTypes(strWebPassword), _
+            Sub(r)
+                If String.IsNullOrEmpty(AddressTypesCheck(r(0))) Then
+                    AddressTypesInsert(r(0), r(1), r(2))
+                Else
+                    AddressTypesUpdate(r(0), r(1), r(2))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadxCompanyTypes()
+        DownLoadRows("Company Types", ws.DownloadFromServer_xCompanyTypes(strWebPassword), _
+            Sub(r)
+                If String.IsNullOrEmpty(CompanyTypesCheck(r(0))) Then
+                    xCompanyTypesInsert(r(0), r(1), r(2))
+                Else
+                    xCompanyTypesUpdate(r(0), r(1), r(2))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadxCountries()
+        DownLoadRows("Countries", ws.DownloadFromServer_xCountries(strWebPassword), _
+            Sub(r)
+                If String.IsNullOrEmpty(CountriesCheck(r(0))) Then
+                    xCountriesInsert(r(0), r(1), r(2))
+                Else
+                    xCountriesUpdate(r(0), r(1), r(2))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadxDepartment()
+        DownLoadRows("Departments", ws.DownloadFromServer_xDepartment(strWebPassword), _
+            Sub(r)
+                If String.IsNullOrEmpty(DepartmentCheck(r(0))) Then
+                    xDepartmentInsert(r(0), r(1), r(2))
+                Else
+                    xDepartmentUpdate(r(0), r(1), r(2))
+                End If
+            End Sub)
+    End Sub
+
+    Private Sub DownLoadxPostcodes()
+        DownLoadRows("Postcodes", ws.DownloadFromServer_xPostcodes(strWebPassword), _
+            Sub(r)
+                If String.IsNullOrEmpty(PostcodesCheck(r(0))) Then
+                    xPostcodesInsert(r(0), r(1))
+                Else
+                    xPostcodesUpdate(r(0), r(1))
+                End If
+            End Sub)
     End Sub
 
 #End Region

@@ -28,7 +28,16 @@ Module WsTime
         "tJobs|JobID:Decimal,JobName:String,StartDate:DateTime,HasEndDate:Boolean,EndDate:String,Attributes:String,ClientID:Decimal,FollowUpCall:Boolean,FollowUpCallDate:DateTime,StatusID:String,JobIsComplete:Boolean",
         "xUsers|UserID:Int64,Firstname:String,Surname:String,IsInstructor:Boolean,NormalHours:Int64,ContactID:Int64,UserIsActive:Boolean",
         "PERSON|PERSONID:String,LASTNAME:String,ISINSTRUCTOR:Int32,LASTMODIFIEDDATE:DateTime,NORMALHOURS:Decimal",
-        "TEMPLATES|TEMPLATECODE:String,FINGERSELECT:String,VALIDCODE:Decimal,FMT:Decimal,GUAR:Byte[],RESIDENTID:Decimal"}
+        "TEMPLATES|TEMPLATECODE:String,FINGERSELECT:String,VALIDCODE:Decimal,FMT:Decimal,GUAR:Byte[],RESIDENTID:Decimal",
+        "tConfiguration|ConfigurationID:Decimal,ConfigurationKey:String,ConfigurationValue:String,ConfigurationDescription:String",
+        "tDigitalOutput|TriggerID:Decimal,TriggerName:String,TriggerState:Boolean,TriggerIsActive:Boolean,TriggerOrder:Decimal",
+        "tPublicHolidays|PublicHolidayID:Decimal,PublicHolidayDescription:String,PublicHolidayDateTime:DateTime,PublicHolidayIsActive:Boolean,PublicHolidayIsExpired:Boolean,PublicHolidayEndDateTime:DateTime,PublicHolidayIsResolved:Boolean,PublicHolidayResolvedDate:DateTime",
+        "tTransactionTypes|TransactionTypeID:Decimal,TransactionTypeDescription:String,TransactionTypeIsActive:Boolean,TransactionTypeDate:DateTime",
+        "xAddressTypes|AddressTypeID:Decimal,AddressTypeName:String,AddressTypeShow:Boolean",
+        "xCompanyTypes|CompanyTypeID:Decimal,CompanyTypeName:String,CompanyTypeShow:Boolean",
+        "xCountries|CountryID:Decimal,CountryName:String,CountryCode:String",
+        "xDepartment|DepartmentID:Decimal,DepartmentCode:String,DepartmentName:String",
+        "xPostcodes|PostcodeID:Decimal,PostcodeNumber:String"}
 
     Private strPassword As String
     Private strDataFile As String

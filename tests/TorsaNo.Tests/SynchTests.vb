@@ -64,6 +64,18 @@ Public Class SynchTests
         Dim drTemplate As DataRow = Row("SELECT RESIDENTID, GUAR FROM TEMPLATES WHERE (TEMPLATECODE = '1001')")
         Assert.Equal(1001D, drTemplate(0))
         Assert.Equal("finger-1001", Text.Encoding.UTF8.GetString(CType(drTemplate(1), Byte())))
+
+        Assert.Equal("Valley Steel Pty Ltd", Row("SELECT ConfigurationValue FROM tConfiguration WHERE (ConfigurationID = 901)")(0))
+        Assert.Equal(New Object() {"Gate", True, 5D}, Row("SELECT TriggerName, TriggerIsActive, TriggerOrder FROM tDigitalOutput WHERE (TriggerID = 5)").ItemArray)
+        Assert.Equal(0L, executescalarSQL("SELECT COUNT(*) FROM tDigitalOutput WHERE (TriggerID = 6)"))
+        Assert.Equal(New Object() {"New Year's Day", New Date(2025, 1, 1), DBNull.Value, DBNull.Value}, Row("SELECT PublicHolidayDescription, PublicHolidayDateTime, PublicHolidayEndDateTime, PublicHolidayIsResolved FROM tPublicHolidays WHERE (PublicHolidayID = 901)").ItemArray)
+        Assert.Equal(New Object() {New Date(2025, 1, 27, 23, 59, 0), True}, Row("SELECT PublicHolidayEndDateTime, PublicHolidayIsResolved FROM tPublicHolidays WHERE (PublicHolidayID = 902)").ItemArray)
+        Assert.Equal(New Object() {"Start Shift", New Date(2024, 1, 1)}, Row("SELECT TransactionTypeDescription, TransactionTypeDate FROM tTransactionTypes WHERE (TransactionTypeID = 1)").ItemArray)
+        Assert.Equal("Postal", Row("SELECT AddressTypeName FROM xAddressTypes WHERE (AddressTypeID = 2)")(0))
+        Assert.Equal(New Object() {"Supplier", False}, Row("SELECT CompanyTypeName, CompanyTypeShow FROM xCompanyTypes WHERE (CompanyTypeID = 2)").ItemArray)
+        Assert.Equal("NZ", Row("SELECT CountryCode FROM xCountries WHERE (CountryID = 2)")(0))
+        Assert.Equal("Fabrication", Row("SELECT DepartmentName FROM xDepartment WHERE (DepartmentID = 901)")(0))
+        Assert.Equal("3220", Row("SELECT PostcodeNumber FROM xPostcodes WHERE (PostcodeID = 2)")(0))
     End Sub
 
     <Fact>
@@ -73,6 +85,8 @@ Public Class SynchTests
         nonquerySQL("UPDATE xStatus SET StatusDescription = 'Changed' WHERE (StatusID = 2)")
         nonquerySQL("UPDATE xContacts SET ContactMobile = 'Changed' WHERE (ContactID = 1001)")
         nonquerySQL("UPDATE TEMPLATES SET FINGERSELECT = 'Changed' WHERE (TEMPLATECODE = '1001')")
+        nonquerySQL("UPDATE xDepartment SET DepartmentName = 'Changed' WHERE (DepartmentID = 902)")
+        nonquerySQL("UPDATE tPublicHolidays SET PublicHolidayEndDateTime = '2025-01-02', PublicHolidayIsResolved = 1 WHERE (PublicHolidayID = 901)")
 
         Synchronise(m_strWebPassword, lstMessages).Dispose()
 
@@ -82,11 +96,30 @@ Public Class SynchTests
         Assert.Equal("1,2", Row("SELECT FINGERSELECT FROM TEMPLATES WHERE (TEMPLATECODE = '1001')")(0))
         Assert.Equal(1L, executescalarSQL("SELECT COUNT(*) FROM TEMPLATES WHERE (TEMPLATECODE = '1001')"))
         Assert.Equal(2L, executescalarSQL("SELECT COUNT(*) FROM xContacts WHERE (ContactID IN (1001, 1002))"))
+        Assert.Equal("Dispatch", Row("SELECT DepartmentName FROM xDepartment WHERE (DepartmentID = 902)")(0))
+        Assert.Equal(New Object() {DBNull.Value, DBNull.Value}, Row("SELECT PublicHolidayEndDateTime, PublicHolidayIsResolved FROM tPublicHolidays WHERE (PublicHolidayID = 901)").ItemArray)
+        Assert.Equal(2L, executescalarSQL("SELECT COUNT(*) FROM xPostcodes WHERE (PostcodeID IN (1, 2))"))
     End Sub
 
     <Fact>
-    Public Sub AWrongWebPasswordIsReportedAndDownloadsNothing()
+    Public Sub SynchroniseUploadsTheUnsentClockingsAndJobLinksAndMarksThemSent()
+        Dim guidClocking As Guid = SaveTransactionRecord(1001, Now, acAction.Start_Job, 0)
+        SaveJobTransactionLink(501, guidClocking, Now)
+        Dim lstMessages As New List(Of String)
+
+        Using frm As frmSynch = Synchronise(m_strWebPassword, lstMessages)
+            Assert.Equal("", frm.lblMsg.Text)
+        End Using
+
+        Assert.Equal(True, Row("SELECT TransactionsIsSent FROM tTransactions WHERE (TransactionID = '" & guidClocking.ToString & "')")(0))
+        Assert.Equal(True, Row("SELECT lnkJobTransactionIsSent FROM tlnkJobTransactions WHERE (TransactionID = '" & guidClocking.ToString & "')")(0))
+        Assert.Equal(0L, executescalarSQL("SELECT COUNT(*) FROM tTransactions WHERE (TransactionsIsSent IS NULL)"))
+    End Sub
+
+    <Fact>
+    Public Sub AWrongWebPasswordIsReportedAndDownloadsAndMarksNothing()
         nonquerySQL("DELETE FROM xSuburbs")
+        Dim guidClocking As Guid = SaveTransactionRecord(1001, Now, acAction.Start_Shift, 0)
         Dim lstMessages As New List(Of String)
 
         Using frm As frmSynch = Synchronise("not the password", lstMessages)
@@ -94,6 +127,7 @@ Public Class SynchTests
             Assert.StartsWith("Error - Downloading", frm.lblMsg.Text)
         End Using
         Assert.Equal(0L, executescalarSQL("SELECT COUNT(*) FROM xSuburbs"))
+        Assert.Equal(DBNull.Value, Row("SELECT TransactionsIsSent FROM tTransactions WHERE (TransactionID = '" & guidClocking.ToString & "')")(0))
     End Sub
 
 End Class
