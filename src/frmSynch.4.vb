@@ -57,39 +57,37 @@ Partial Public Class frmSynch
 #Region " Upload "
 
     ''' <summary>
-    ''' Sends the clockings not yet sent and, when the service takes them all, marks them sent.
+    ''' Sends the clockings not yet sent.
     ''' </summary>
     Private Sub UpLoadtTransactions()
         Dim ds As DataSet = clstTransactions.GetDataSet()
         For Each drSent As DataRow In ds.Tables(0).Select("TransactionsIsSent IS NOT NULL")
             ds.Tables(0).Rows.Remove(drSent)
         Next
-        If ds.Tables(0).Rows.Count = 0 Then Exit Sub
-
-        lblStatus.Text = "Uploading Transactions..."
-        Application.DoEvents()
-        If ws.UploadToServer_tTransactions(strWebPassword, ds) = ds.Tables(0).Rows.Count Then
-            clstTransactions.UpdateStatus(True)
-        Else
-            lblMsg.Text = "Error - Uploading Transactions..."
-        End If
+        UpLoadRows("Transactions", ds, AddressOf ws.UploadToServer_tTransactions, AddressOf clstTransactions.UpdateStatus)
     End Sub
 
     ''' <summary>
-    ''' Sends the job links not yet sent and, when the service takes them all, marks them sent.
+    ''' Sends the job links not yet sent; an empty parameter list calls the overload that reads them.
     ''' </summary>
     Private Sub UpLoadtlnkJobTransactions()
         Dim objLinks As New clstlnkJobTransactions
-        ' An empty parameter list calls the overload that reads the links not yet sent.
-        Dim ds As DataSet = objLinks.GetDataSet(New SqlParameter() {})
+        UpLoadRows("Job Transactions", objLinks.GetDataSet(New SqlParameter() {}), AddressOf ws.UploadToServer_tlnkJobTransactions, AddressOf objLinks.UpdateStatus)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the rows of ds, if any, and marks them sent when the service takes them all; else
+    ''' lblMsg tells of the error.
+    ''' </summary>
+    Private Sub UpLoadRows(ByVal sTableName As String, ByVal ds As DataSet, ByVal upload As Func(Of String, DataSet, Integer), ByVal markSent As Action(Of Boolean))
         If ds.Tables(0).Rows.Count = 0 Then Exit Sub
 
-        lblStatus.Text = "Uploading Job Transactions..."
+        lblStatus.Text = "Uploading " & sTableName & "..."
         Application.DoEvents()
-        If ws.UploadToServer_tlnkJobTransactions(strWebPassword, ds) = ds.Tables(0).Rows.Count Then
-            objLinks.UpdateStatus(True)
+        If upload(strWebPassword, ds) = ds.Tables(0).Rows.Count Then
+            markSent(True)
         Else
-            lblMsg.Text = "Error - Uploading Job Transactions..."
+            lblMsg.Text = "Error - Uploading " & sTableName & "..."
         End If
     End Sub
 
