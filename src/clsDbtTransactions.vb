@@ -1787,9 +1787,9 @@ Friend NotInheritable Class clsDbtTransactions
 
         ' Works in two steps, each on its own connection. First it reads the time and contact of
         ' guidTransactionID. Then it returns the earliest transaction of decTransactionTypeID for
-        ' that contact within one minute either side. A missing source row, no match and a
-        ' database error all give Guid.Empty, so callers must test for Guid.Empty and cannot tell
-        ' these cases apart.
+        ' that contact within one minute either side. No match gives Guid.Empty, so callers must
+        ' test for Guid.Empty. A missing source row or a database error raises
+        ' ApplicationException.
         Dim strSQL As String
         Dim dtDate As DateTime
         ' ContactID is read into a Long, which converts the decimal column value. A fractional
@@ -1811,7 +1811,7 @@ Friend NotInheritable Class clsDbtTransactions
                 End With
                 ' If no row has guidTransactionID, dtDate stays Date.MinValue. Then
                 ' dtDate.AddMinutes(-1) in the second query throws ArgumentOutOfRangeException,
-                ' and the empty Catch turns that into a Guid.Empty result. A NULL
+                ' and the Catch rethrows that as ApplicationException. A NULL
                 ' TransactionDateTime ends the same way, because DBNull cannot be cast to Date.
                 Dim reader As SqlClient.SqlDataReader = scCommand.ExecuteReader
                 While reader.Read
@@ -1832,7 +1832,7 @@ Friend NotInheritable Class clsDbtTransactions
 
             ' These reads run outside any caller transaction. Under the default READ COMMITTED
             ' isolation they can wait on rows locked by a transaction that is still open on
-            ' another connection. A timeout here also ends as Guid.Empty.
+            ' another connection. A timeout here also raises ApplicationException.
             Using scConnection As New SqlClient.SqlConnection(gConnectionString)
 
                 Dim scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -1856,7 +1856,9 @@ Friend NotInheritable Class clsDbtTransactions
                 reader.Close()
             End Using
         Catch err As Exception
-            'Do nothing
+            Throw New ApplicationException( _
+             "clsDbtTransactions.GetJobGuidID: Error retrieving data from table ""tTransactions"": " & _
+             err.Message, err)
         End Try
 
         Return guidReturn
@@ -1865,7 +1867,8 @@ Friend NotInheritable Class clsDbtTransactions
     Friend Shared Function GetTransactionGuidID(ByVal guidTransactionID As Guid, ByVal decTransactionTypeID As Decimal) As Guid
 
         ' Same two-step lookup and the same inclusive one-minute window as GetJobGuidID, with
-        ' Guid.Empty on any failure or no match. There is no join to tTransactionTypes and no
+        ' Guid.Empty on no match and ApplicationException on failure. There is no join to
+        ' tTransactionTypes and no
         ' ORDER BY, so when several rows match, which one is read first is not fixed.
         Dim strSQL As String
         Dim dtDate As DateTime
@@ -1915,7 +1918,9 @@ Friend NotInheritable Class clsDbtTransactions
                 reader.Close()
             End Using
         Catch err As Exception
-            'Do nothing
+            Throw New ApplicationException( _
+             "clsDbtTransactions.GetTransactionGuidID: Error retrieving data from table ""tTransactions"": " & _
+             err.Message, err)
         End Try
 
         Return guidReturn
@@ -1926,8 +1931,8 @@ Friend NotInheritable Class clsDbtTransactions
         ' Finds a transaction of decTransactionTypeID for the same contact that is linked to
         ' decJobID through tlnkJobTransactions. The search runs from the source time to 24 hours
         ' later, both ends included: a source at 22:00 searches until 22:00 the next day. There is
-        ' no ORDER BY, so with several matches the one returned is not fixed. Any failure or no
-        ' match gives Guid.Empty.
+        ' no ORDER BY, so with several matches the one returned is not fixed. No match gives
+        ' Guid.Empty; a failure raises ApplicationException.
         Dim strSQL As String
         Dim dtDate As DateTime
         Dim lngContactID As Long
@@ -1982,7 +1987,9 @@ Friend NotInheritable Class clsDbtTransactions
                 reader.Close()
             End Using
         Catch err As Exception
-            'Do nothing
+            Throw New ApplicationException( _
+             "clsDbtTransactions.GetTransactionEndJobGuidID: Error retrieving data from table ""tTransactions"": " & _
+             err.Message, err)
         End Try
 
         Return guidReturn
