@@ -807,21 +807,16 @@ Partial Friend NotInheritable Class clstContactOnSite
     ''' <returns>True if the sort clause is safe to use</returns>
     Private Shared Function IsValidOrderBy(ByVal strOrderBy As String) As Boolean
 
-        If strOrderBy Is Nothing Then
-            Return True
+        If strOrderBy Is Nothing OrElse strOrderBy.Trim().Length = 0 Then
+            Return False
         End If
 
-        ' Only the characters are checked, not the column names or keywords. "[ContactOnSiteDate]
-        ' DESC, ContactID" passes, while "ContactID;x" fails on the semicolon and "ContactID--"
-        ' fails on the dashes. An unknown column name passes here and is rejected by the server
-        ' instead. Char.IsLetterOrDigit accepts any Unicode letter or digit, not only ASCII ones.
-        For Each chrChar As Char In strOrderBy
-            If Not (Char.IsLetterOrDigit(chrChar) OrElse " ,[]_.".IndexOf(chrChar) >= 0) Then
-                Return False
-            End If
-        Next ' chrChar
-
-        Return True
+        ' Each item must be a column name, optionally bracketed or dotted, with an optional ASC
+        ' or DESC. "[ContactOnSiteDate] DESC, ContactID" passes, while "ContactID;x" and
+        ' "ContactID x" fail. An unknown column name passes here and is rejected by the server
+        ' instead.
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", _
+            System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
     End Function
 
