@@ -324,9 +324,9 @@ Partial Friend NotInheritable Class clstContactOnSite
 
       dr = cm.ExecuteReader
 
-      While dr.Read
+      If dr.Read Then
         lngContactOnSiteID = CLng(dr.Item(0))
-      End While
+      End If
 
       dr.Close()
       sc.Close()
