@@ -2769,9 +2769,9 @@ Friend NotInheritable Class clstDigitalOutput
 
     ''' <summary>
     ''' Sets TriggerState to 1 or 0 for one trigger, on a connection of its own. Every
-    ''' exception, from opening the connection to running the UPDATE, is caught and dropped, so
-    ''' the caller gets no sign of failure. An unknown ID updates no row, and that is not
-    ''' reported either.
+    ''' exception, from opening the connection to running the UPDATE, is rethrown as
+    ''' ApplicationException with the original error as InnerException. An unknown ID updates
+    ''' no row, and that is not reported.
     ''' </summary>
     Friend Shared Sub ChangeStatus(ByVal lngTriggerID As Long, ByVal blnTrigger As Boolean)
         Dim intRecordsAffected As Integer = 0
@@ -2789,7 +2789,7 @@ Friend NotInheritable Class clstDigitalOutput
             End If
 
             ' The Using blocks dispose the command and the connection even when
-            ' ExecuteNonQuery throws, before the exception reaches the empty Catch.
+            ' ExecuteNonQuery throws, before the exception reaches the Catch.
             Using scConnection As New SqlClient.SqlConnection(gConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -2805,6 +2805,9 @@ Friend NotInheritable Class clstDigitalOutput
             End Using
 
         Catch exc As Exception
+            Throw New ApplicationException(String.Concat("clstDigitalOutput.ChangeStatus: " & _
+                "Error updating record in table ""tDigitalOutput"": ", _
+                exc.Message), exc)
         End Try
     End Sub
 
