@@ -197,14 +197,16 @@ Partial Friend NotInheritable Class clstLeave
             ' LeaveID is written explicitly so a transferred leave keeps the number its
             ' related absence refers to. The remaining columns match the identity-generating
             ' overload.
-            sSQL = "INSERT INTO [tLeave] ([LeaveID], [AbsentTypeID], [LeaveDescription], [LeaveStartDate], [LeaveEndDate], " & _
+            sSQL = "SET IDENTITY_INSERT [tLeave] ON; " & _
+                  "INSERT INTO [tLeave] ([LeaveID], [AbsentTypeID], [LeaveDescription], [LeaveStartDate], [LeaveEndDate], " & _
                                             "[LeaveIsApprove], [LeaveIsActive], [LeaveIsRejected], [LeaveResponseNote], " & _
                                             "[ContactID], [LeaveApproveBy], [LeaveIsSentToMYOB], [LeaveTotalHours], " & _
                                             "[LeaveSentToMYOBDate], [LeaveIsSent], [LeaveIsAllDay]) " & _
                   "VALUES (@LeaveID, @AbsentTypeID, @LeaveDescription, @LeaveStartDate, @LeaveEndDate, " & _
                                             "@LeaveIsApprove, @LeaveIsActive, @LeaveIsRejected, @LeaveResponseNote, " & _
                                             "@ContactID, @LeaveApproveBy, @LeaveIsSentToMYOB, @LeaveTotalHours, " & _
-                                            "@LeaveSentToMYOBDate, @LeaveIsSent, @LeaveIsAllDay)"
+                                            "@LeaveSentToMYOBDate, @LeaveIsSent, @LeaveIsAllDay); " & _
+                  "SET IDENTITY_INSERT [tLeave] OFF"
 
             ' The connection is private to this call. Session settings applied elsewhere do
             ' not carry over, and nothing here can join a caller's transaction.
