@@ -6,11 +6,14 @@ Partial Friend NotInheritable Class clstTransactions
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' The ORDER BY text goes into the SQL exactly as written, so this pattern is the only
-        ' check on it. It allows letters, digits, underscore, whitespace, square brackets, commas
-        ' and dots, and rejects anything else. "[TransactionDate] DESC, [ContactID]" passes, while
+        ' check on it. It allows only a comma-separated list of column names, plain or in square
+        ' brackets, optionally dotted and each optionally followed by ASC or DESC, and rejects
+        ' anything else. "[TransactionDate] DESC, [ContactID]" passes, while
         ' text with a semicolon, quote, hyphen or parenthesis fails. Nothing is treated as an
         ' empty string, and an empty string passes because the pattern allows zero characters.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then _
+        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), _
+                "^\s*((\[[\w\s]+\]|\w+)(\.(\[[\w\s]+\]|\w+))*(\s+(ASC|DESC))?(\s*,\s*(\[[\w\s]+\]|\w+)(\.(\[[\w\s]+\]|\w+))*(\s+(ASC|DESC))?)*)?\s*$", _
+                System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End Sub
 
