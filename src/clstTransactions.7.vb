@@ -499,10 +499,17 @@ Partial Friend NotInheritable Class clstTransactions
                     strAction = "Start Break"
                 Case "Start Job"
                     lngTransactionTypeID = clstTransactionTypes.GetID("End Job")
+                    strAction = "End Job"
                 Case "End Job"
                     lngTransactionTypeID = clstTransactionTypes.GetID("Start Job")
+                    strAction = "Start Job"
                 Case Else
                     lngTransactionTypeID = clstTransactionTypes.GetID("Start Shift")
+
+                    '' Update the contact to say they are onsite
+                    clstContactOnSite.Insert(Now(), lngContactID, True, True)
+
+                    strAction = "Start Shift"
             End Select
 
             ' Every automatic entry carries the comment "Auto - Valid", which is the value
