@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clstTransactions
                 cn.Close()
             End Using
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
