@@ -7,8 +7,7 @@ Imports System.Collections.Generic
 ''' Data access for tlnkJobTransactions. It keeps no state between calls: overloads without a
 ''' connection open their own from gConnectionString, and overloads that take scConnection or
 ''' stTransaction use the caller's connection and leave it open. Every failure is rethrown as an
-''' ApplicationException that names the method and keeps the original as InnerException, except in
-''' UpdateStatus.
+''' ApplicationException that names the method and keeps the original as InnerException.
 ''' </summary>
 Friend NotInheritable Class clstlnkJobTransactions
     ''' <summary>
@@ -1131,8 +1130,8 @@ Friend NotInheritable Class clstlnkJobTransactions
             Using SqlConnection1 As New SqlConnection(gConnectionString)
                 SqlConnection1.Open()
 
-                ' The Catch of this method is empty. Any connection or SQL failure is swallowed,
-                ' and the caller gets no sign of whether rows were marked.
+                ' Any connection or SQL failure is rethrown by the Catch of this method, so the
+                ' caller learns that the rows were not marked.
                 Using SqlCommand1 As New SqlCommand(strSQL, SqlConnection1)
                     SqlCommand1.ExecuteNonQuery()
                 End Using
@@ -1140,6 +1139,7 @@ Friend NotInheritable Class clstlnkJobTransactions
                 SqlConnection1.Close()
             End Using
         Catch Ex As Exception
+            Throw New ApplicationException("clstlnkJobTransactions.UpdateStatus: Error updating data in table ""tlnkJobTransactions"": " & Ex.Message, Ex)
         End Try
     End Sub
 End Class
