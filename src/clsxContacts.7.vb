@@ -36,11 +36,12 @@ Partial Friend NotInheritable Class clsxContacts
     If strOrderBy Is Nothing Then
       Return True
     End If
-    ' The pattern admits only word characters (Unicode letters, digits, underscore), whitespace,
-    ' square brackets, dots and commas, and the empty string also matches. For example,
-    ' "[ContactLastName] DESC, [ContactFirstName]" passes, while "LEN(ContactLastName)" fails
-    ' because of the parentheses.
-    Return Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$")
+    ' The pattern admits only a comma-separated list of column names (plain words or bracketed
+    ' words, optionally joined by dots), each optionally followed by ASC or DESC, and the empty
+    ' string also matches. For example, "[ContactLastName] DESC, [ContactFirstName]" passes,
+    ' while "LEN(ContactLastName)" or a name followed by other words fails.
+    Dim strItem As String = "(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?"
+    Return Regex.IsMatch(strOrderBy, "^\s*(?:" + strItem + "\s*(?:,\s*" + strItem + "\s*)*)?$", RegexOptions.IgnoreCase)
   End Function
 
 #Region "Get Data Row with Strongly-Typed Parameters"
