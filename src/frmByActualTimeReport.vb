@@ -475,9 +475,10 @@ Public Class frmByActualTimeReport
             End Select
             ' Every item click reloads the grid, including one where the save dialog was
             ' cancelled. Any exception from printing, exporting or reloading is caught here, and
-            ' no message is shown.
+            ' its message is shown.
             Call PopulateDataGrid()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
 
@@ -499,12 +500,13 @@ Public Class frmByActualTimeReport
     Private Sub ExportToExcel(ByVal strFileName As String)
         Dim strFile As String = strFileName
         Try
-            ' An IOException, such as the file being open elsewhere, ends the export with no
-            ' message. Any other failure is shown in full.
+            ' An IOException, such as the file being open elsewhere, ends the export with its
+            ' message shown. Any other failure is shown in full.
             UltraGridExcelExporter1.Export(dg, strFile)
         Catch ex As System.IO.IOException
             If ex.Message.Contains("it is being used by another process.") Then
             End If
+            MsgBox(ex.Message)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
