@@ -40,7 +40,7 @@ Public Class frmByDailyViewError
 
     ''' <summary>
     ''' Rebinds the grid to the active Start Shift and End Shift clockings on dtDate's day, for
-    ''' names containing txtName. Any error is swallowed and the grid keeps whatever it showed
+    ''' names containing txtName. Any error is shown in a message and the grid keeps whatever it showed
     ''' before.
     ''' </summary>
     Private Sub PopulateDataGrid()
@@ -70,6 +70,7 @@ Public Class frmByDailyViewError
             ' refreshed rows.
             UcGridNavigation921.MyGrid = dg
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
 
@@ -122,8 +123,8 @@ Public Class frmByDailyViewError
 
     ''' <summary>
     ''' Returns one row per job segment for timesheets that start on dtDate's day. Each row repeats
-    ''' the timesheet's band totals and break total. The LIKE ends in %, so this is a prefix match:
-    ''' number 12 also returns rows for 123. The right outer join keeps timesheets that have no job
+    ''' the timesheet's band totals and break total. The employee number must match exactly, so
+    ''' number 12 does not return rows for 123. The right outer join keeps timesheets that have no job
     ''' rows, and their job columns come back as DBNull. Date_Worked uses style 103, day/month/year.
     ''' </summary>
     Private Function GetCSDataSet(ByVal strEmpNumber As String) As DataSet
@@ -138,7 +139,7 @@ Public Class frmByDailyViewError
         "FROM tJobs INNER JOIN tJobTimeSheet ON tJobs.JobID = tJobTimeSheet.JobID RIGHT OUTER JOIN tTimeSheet INNER JOIN " & _
         "xContacts ON tTimeSheet.ContactID = xContacts.ContactID ON tJobTimeSheet.TimeSheetID = tTimeSheet.TimeSheetID " & _
         "WHERE (tTimeSheet.TimeSheetStartTime BETWEEN CONVERT(DATETIME, '" & Format(dtDate.Value, "yyyy-MM-dd") & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(dtDate.Value, "yyyy-MM-dd") & " 23:59:59', 102)) " & _
-        "AND (xContacts.ContactEmployeeNumber LIKE N'" & Replace(strEmpNumber, "'", "''") & "%') ORDER BY Employee_Number, tJobTimeSheet.JobTimeSheetStart"
+        "AND (xContacts.ContactEmployeeNumber = N'" & Replace(strEmpNumber, "'", "''") & "') ORDER BY Employee_Number, tJobTimeSheet.JobTimeSheetStart"
 
         ds = SQLHelper.ExecuteDataSet(gConnectionString, CommandType.Text, strSelectSQL, Nothing)
 
@@ -169,7 +170,7 @@ Public Class frmByDailyViewError
                       "tTransactions.TransactionIsImported, tTransactions.ContactID, tTransactions.AbsentTypeID, tTransactionTypes.TransactionTypeDescription FROM tTransactions INNER JOIN tTransactionTypes ON " & _
                       "tTransactions.TransactionTypeID = tTransactionTypes.TransactionTypeID " & _
                       "WHERE (tTransactions.TransactionDateTime BETWEEN CONVERT(DATETIME, '" & Format(dtstart, "yyyy-MM-dd HH:mm:ss") & "', 102) AND CONVERT(DATETIME, '" & Format(dtEnd, "yyyy-MM-dd HH:mm:ss") & "', 102)) AND " & _
-                      "(tTransactions.ContactID = " & lngContactID & ") AND (tTransactionTypes.TransactionTypeDescription LIKE '%BREAK%')"
+                      "(tTransactions.ContactID = " & lngContactID & ") AND (tTransactionTypes.TransactionTypeDescription LIKE '%BREAK%') ORDER BY tTransactions.TransactionDateTime"
 
 
             ds = SQLHelper.ExecuteDataSet(gConnectionString, CommandType.Text, strsql, Nothing)
@@ -204,8 +205,8 @@ Public Class frmByDailyViewError
 
     ''' <summary>
     ''' Builds the payroll CSV table with eight string columns, one or more rows per employee for
-    ''' dtDate's day. The caller writes it out. An error anywhere is swallowed, and the returned
-    ''' DataSet then has no table.
+    ''' dtDate's day. The caller writes it out. An error anywhere is passed on to the
+    ''' caller.
     ''' </summary>
     Private Function CreateCSV() As DataSet
         Dim contactDataSet, timeSheetTransactionsDataSet As DataSet
@@ -333,10 +334,10 @@ Public Class frmByDailyViewError
                                 reportMinute = DateDiff(DateInterval.Minute, timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("JobTimeSheetStart"), timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("JobTimeSheetEnd")) - dblBreakTotalMins
                                 reportMinute = RoundNearestMinutes(reportMinute, TimeRounding._15_Minutes)
                             Else
-                                dblHourlyTotalMins = DateDiff(DateInterval.Minute, timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("TimeSheetStartTime"), timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("TimeSheetEndTime")) - dblTimeSheetBreakMins
+                                dblHourlyTotalMins = DateDiff(DateInterval.Minute, timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("TimeSheetStartTime"), timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("TimeSheetEndTime"))
                                 dblHourlyTotalMins = RoundNearestMinutes(dblHourlyTotalMins, TimeRounding._15_Minutes)
 
-                                reportMinute = dblHourlyTotalMins
+                                reportMinute = dblHourlyTotalMins - dblTimeSheetBreakMins
                                 reportMinute = RoundNearestMinutes(reportMinute, TimeRounding._15_Minutes)
                             End If
 
@@ -376,9 +377,9 @@ Public Class frmByDailyViewError
                                 rowEmployeeSystem.Item("Double_Time_And_Half") = 0
 
                                 dtEmployeeSystem.Rows.Add(rowEmployeeSystem)
+                                dblRemainingDoubleTimeMins -= reportMinute - dblRemainingTimeAndHalfMins - dblRemainingNormalMins
                                 dblRemainingNormalMins = 0
                                 dblRemainingTimeAndHalfMins = 0
-                                dblRemainingDoubleTimeMins -= reportMinute - dblRemainingTimeAndHalfMins - dblRemainingNormalMins
                             ElseIf dblHourlyTotalMins - dblTimeSheetBreakMins > dblNormalMins Then
                                 rowEmployeeSystem = dtEmployeeSystem.NewRow
                                 rowEmployeeSystem.Item("Employee_Number") = timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("Employee_Number")
@@ -391,8 +392,8 @@ Public Class frmByDailyViewError
                                 rowEmployeeSystem.Item("Double_Time_And_Half") = 0
 
                                 dtEmployeeSystem.Rows.Add(rowEmployeeSystem)
-                                dblRemainingNormalMins = 0
                                 dblRemainingTimeAndHalfMins -= reportMinute - dblRemainingNormalMins
+                                dblRemainingNormalMins = 0
                             ElseIf dblHourlyTotalMins - dblTimeSheetBreakMins <= dblNormalMins Then
                                 rowEmployeeSystem = dtEmployeeSystem.NewRow
                                 rowEmployeeSystem.Item("Employee_Number") = timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("Employee_Number")
@@ -421,6 +422,7 @@ Public Class frmByDailyViewError
 
 
         Catch ex As Exception
+            Throw
         End Try
         Return ds
     End Function
@@ -687,11 +689,12 @@ Public Class frmByDailyViewError
             UltraGridExcelExporter1.Export(dg, strFile)
 
         Catch ex As IO.IOException
-            ' Both outcomes of this check end the export silently. Only other errors reach the
-            ' message box.
+            ' Both outcomes of this check end the export after showing the error message.
+            ' Other errors reach the message box below.
             If ex.Message.Contains("it is being used by another process.") = True Then
 
             End If
+            MsgBox(ex.Message)
         Catch ex As Exception
             MsgBox(ex.ToString)
             Exit Sub
@@ -731,7 +734,7 @@ Public Class frmByDailyViewError
 
     ''' <summary>
     ''' Runs the chosen explorer bar action. Any exception, such as Add or Edit with no active row,
-    ''' is swallowed and also skips the global reset and grid reload at the end.
+    ''' is shown in a message, and the global reset and grid reload still run.
     ''' </summary>
     Private Sub UltraExplorerBar1_ItemClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles UltraExplorerBar1.ItemClick
         Dim myTimeAndAttendanceSystem As New clsTimeAndattendanceSystem
@@ -801,7 +804,7 @@ Public Class frmByDailyViewError
                     myCSV = New clsCSVFormat(contactsDataSet, values)
                     myCSV.writeData()
                     ' Shown only if writeData returns. A failure goes to the Catch block, which
-                    ' shows nothing.
+                    ' shows the error.
                     MessageBox.Show("Exported to csv successfully....")
                 Case Else
             End Select
@@ -813,7 +816,9 @@ Public Class frmByDailyViewError
             PopulateDataGrid()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            gContactID = 0
+            PopulateDataGrid()
         End Try
     End Sub
 
