@@ -60,8 +60,7 @@ Public Class frmByJobsReport
         bIsAdmin = False
         bIsAdmin1 = False
 
-        ' On any error the minutes summed so far are returned, which is 0 if the query itself
-        ' fails.
+        ' Any error, including a null total, is passed on to the caller.
         Try
 
             ' The range runs from 00:00:00 on the From day to 23:59:59 on the To day, so the whole
@@ -82,7 +81,7 @@ Public Class frmByJobsReport
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
         Return dbCurrentTotal
@@ -125,7 +124,7 @@ Public Class frmByJobsReport
             Next
             dsReport.Tables.Add(dbParentTable)
         Catch e As Exception
-
+            MsgBox(e.ToString())
         End Try
         ' If building the table fails, the returned DataSet has no tables.
         Return dsReport
@@ -152,11 +151,11 @@ Public Class frmByJobsReport
             ' the range. HAVING keeps only job numbers ending in the type suffix. These date
             ' bounds must stay identical to those in GetJobTotalWithinPeriod, or listed jobs and
             ' their totals cover different periods.
-            strSQL = "SELECT tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete " _
+            strSQL = "SELECT tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete, tJobs.JobCompeteDate " _
                        & "FROM tJobTimeSheet " _
                        & "INNER JOIN tJobs ON tJobTimeSheet.JobID = tJobs.JobID " _
                        & "WHERE (tJobTimeSheet.JobTimeSheetStart BETWEEN CONVERT(DATETIME, '" & Format(dtFrom.Value, "yyyy-MM-dd") & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(dtTo.Value, "yyyy-MM-dd") & " 23:59:59', 102)) " _
-                       & "GROUP BY tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete " _
+                       & "GROUP BY tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete, tJobs.JobCompeteDate " _
                        & "HAVING (tJobs.JobNumber LIKE '%" & strJobType & "') ORDER BY tJobs.JobNumber"
 
 
@@ -171,7 +170,7 @@ Public Class frmByJobsReport
             'Set Next and Previous buttons as per number of rows
             UcGridNavigation921.MyGrid = dg
         Catch ex As Exception
-
+            MsgBox(ex.ToString())
         End Try
 
     End Sub
@@ -357,11 +356,12 @@ Public Class frmByJobsReport
             UltraGridExcelExporter1.Export(Me.dg, FilePath)
 
         Catch ioEx As System.IO.IOException
-            ' Any IOException ends here without a message. Only other exceptions reach the message
+            ' A file-in-use IOException ends here without a message. Other errors reach a message
             ' box.
             If ioEx.Message.Contains("it is being used by another process.") = True Then
                 Return
             End If
+            MsgBox(ioEx.ToString())
         Catch ex As System.Exception
             ' An error occured while exporting the file.
             MsgBox(ex.ToString())
