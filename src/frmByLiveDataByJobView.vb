@@ -279,8 +279,8 @@ Handles dg.InitializeRow
 
     ''' <summary>
     ''' The globals set here are read by the child forms. After every item, including Print, they
-    ''' are reset and the grid is reloaded. With no active row, Edit and Delete throw, and the empty
-    ''' Catch skips that reset and reload.
+    ''' are reset and the grid is reloaded. With no active row, Edit and Delete throw, and the Catch
+    ''' shows the error, then does that reset and reload.
     ''' </summary>
     Private Sub UltraExplorerBar1_ItemClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles UltraExplorerBar1.ItemClick
 
@@ -359,7 +359,13 @@ Handles dg.InitializeRow
             PopulateDataGrid()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            gblnLiveData = False
+            gTransactionID = Guid.Empty
+            Try
+                PopulateDataGrid()
+            Catch
+            End Try
         End Try
 
     End Sub
