@@ -174,7 +174,7 @@ Public Class frmByPeriodReport
 " tTimeSheet.TimeSheetOtherTime AS Other, tTimeSheet.TimeSheetOverTime AS OT, xContacts.DepartmentID FROM xContacts INNER JOIN" & _
       " tTimeSheet ON xContacts.ContactID = tTimeSheet.ContactID " & _
      "WHERE (tTimeSheet.TimeSheetStartTime BETWEEN CONVERT(DATETIME, '" & Format(dtFromDate.Value, "yyyy-MM-dd HH:mm:ss") & _
-     "', 102) AND CONVERT(DATETIME, '" & Format(dtToDate.Value, "yyyy-MM-dd HH:mm:ss") & "', 102)) AND " & _
+     "', 102) AND CONVERT(DATETIME, '" & Format(dtToDate.Value, "yyyy-MM-dd 23:59:59") & "', 102)) AND " & _
      "(xContacts.ContactCode LIKE '" & Replace(ds2.Tables(0).Rows(iCount)("Code").ToString(), "'", "''") & "') " & _
      "ORDER BY tTimeSheet.TimeSheetStartTime"
             ds3 = returnSQLDataset(strSQLquery, "TimeSheets", "")
@@ -326,8 +326,8 @@ Public Class frmByPeriodReport
      " tTimeSheet.TimeSheetOneHalfTimes AS [Half], tTimeSheet.TimeSheetTwoTimes AS [Two], xContacts.PaymentTypeID, tTimeSheet.TimeSheetID, " & _
 " tTimeSheet.TimeSheetOtherTime AS Other, tTimeSheet.TimeSheetOverTime AS OT, xContacts.DepartmentID FROM xContacts INNER JOIN" & _
      " tTimeSheet ON xContacts.ContactID = tTimeSheet.ContactID " & _
-    "WHERE (tTimeSheet.TimeSheetStartTime BETWEEN CONVERT(DATETIME, '" & Format(dtFromDate.Value, "yyyy-MM-dd HH:mm:ss") & _
-    "', 102) AND CONVERT(DATETIME, '" & Format(dtToDate.Value, "yyyy-MM-dd HH:mm:ss") & "', 102)) AND " & _
+    "WHERE (tTimeSheet.TimeSheetStartTime BETWEEN CONVERT(DATETIME, '" & Format(dtFromDate.Value, "yyyy-MM-dd 00:00:00") & _
+    "', 102) AND CONVERT(DATETIME, '" & Format(dtToDate.Value, "yyyy-MM-dd 23:59:59") & "', 102)) AND " & _
     "(xContacts.ContactCode LIKE '" & Replace(ds2.Tables(0).Rows(inc2)("Code").ToString(), "'", "''") & "') " & _
     "ORDER BY tTimeSheet.TimeSheetStartTime"
             dsTimeSheet = New DataSet
@@ -446,8 +446,8 @@ Public Class frmByPeriodReport
                 ' Total is built from the per-shift minute columns of this second query, and the
                 ' break minutes are then subtracted to give Payable.
                 Total = CInt(ds1.Tables(0).Rows(i)("TimeSheetNormalTime")) + _
-                CInt(ds1.Tables(0).Rows(i)("TimeSheetOverTime")) + _
-                CInt(ds1.Tables(0).Rows(i)("TimeSheetTwoHalfTimes")) + _
+                CInt(ds1.Tables(0).Rows(i)("TimeSheetOneHalfTimes")) + _
+                CInt(ds1.Tables(0).Rows(i)("TimeSheetTwoTimes")) + _
                 CInt(ds1.Tables(0).Rows(i)("TimeSheetTwoHalfTimes"))
                 Payable = Total - CInt(ds1.Tables(0).Rows(i)("TimeSheetBreakTotal"))
 
@@ -532,7 +532,7 @@ Public Class frmByPeriodReport
         Dim dsDepartments As DataSet
         Dim ds1 As DataSet
         Dim ds As DataSet = New DataSet
-        ' Any exception is swallowed here, and the grid keeps whatever it showed before.
+        ' Any exception is shown in a message, and the grid keeps whatever it showed before.
         Try
             'Create Dataset
             If m_strRegisteredCompany = "Tidewater Seafoods" Then
@@ -560,6 +560,7 @@ Public Class frmByPeriodReport
             ' Opens every department so the employee rows show without clicking.
             dg.Rows.ExpandAll(True)
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub dg_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles dg.InitializeLayout
@@ -633,9 +634,8 @@ Public Class frmByPeriodReport
 
     Private Sub frmByDailyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim cAppFunc As New clsApplicationDatabaseFunctions
-        ' The text is built day first, as the 1st of the current month at midnight. It only reads
-        ' back as that date where the current culture parses day before month.
-        dtFromDate.Value = Format(Now(), "01/MM/yyyy 00:00:00")
+        ' The start is the 1st of the current month at midnight, in any culture.
+        dtFromDate.Value = New Date(Now().Year, Now().Month, 1)
         dtToDate.Value = Now()
 
         ' The setting must be read before PopulateDataGrid. Both PopulateDataGrid and
@@ -698,10 +698,12 @@ Public Class frmByPeriodReport
             ' Export
             UltraGridExcelExporter1.Export(dg, fileName)
         Catch e As System.IO.IOException
-            ' A target file held open elsewhere raises IOException and is passed over with no
-            ' message. Any other failure shows the full exception text.
+            ' A target file held open elsewhere raises IOException and shows a message. Any other
+            ' failure shows the full exception text.
             If e.Message.Contains("it is being used by another process.") Then
-
+                MsgBox("The file is open in another program. Close it and export again.")
+            Else
+                MsgBox(e.Message)
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
