@@ -7,7 +7,7 @@ Partial Public Class frmContactAddEdit
     ''' is DepartmentID.
     ''' </summary>
     Private Sub PopulateDepartmentCombo()
-        ' Any failure in the query or the binding is ignored with no message and leaves the combo
+        ' Any failure in the query or the binding is reported in a message and leaves the combo
         ' as it was.
         Try
             'Create Datatable
@@ -23,11 +23,11 @@ Partial Public Class frmContactAddEdit
             cmbDepartment.DisplayMember = "DepartmentName"
             'Populate
             cmbDepartment.DataBind()
-            ' Rows is zero-based, so this activates the second department in name order. With
-            ' fewer than two rows it throws, and the empty Catch below swallows that.
-            cmbDepartment.Rows(1).Activate()
+            ' Rows is zero-based, so this activates the first department in name order when
+            ' there is one.
+            If cmbDepartment.Rows.Count > 0 Then cmbDepartment.Rows(0).Activate()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -39,7 +39,7 @@ Partial Public Class frmContactAddEdit
         ' supplies the ValueMember.
         Me.cmbDepartment.DisplayLayout.Bands(0).Columns("DepartmentID").Hidden = True
         Me.cmbDepartment.DisplayLayout.Bands(0).Columns("DepartmentName").Width = 290
-        Me.cmbDepartment.DisplayLayout.Bands(0).Columns("DepartmentName").Header.Caption = "Last Name"
+        Me.cmbDepartment.DisplayLayout.Bands(0).Columns("DepartmentName").Header.Caption = "Department"
 
     End Sub
 
@@ -65,9 +65,9 @@ Partial Public Class frmContactAddEdit
             cmbSalute.DataBind()
             ' xSalutation is read without ORDER BY, so which salutation becomes active here
             ' depends on the order the database returns.
-            cmbSalute.Rows(1).Activate()
+            If cmbSalute.Rows.Count > 1 Then cmbSalute.Rows(1).Activate()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -77,7 +77,7 @@ Partial Public Class frmContactAddEdit
         Me.cmbSalute.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.None
         Me.cmbSalute.DisplayLayout.Bands(0).Columns("SalutationID").Hidden = True
         Me.cmbSalute.DisplayLayout.Bands(0).Columns("SalutationName").Width = 290
-        Me.cmbSalute.DisplayLayout.Bands(0).Columns("SalutationName").Header.Caption = "Last Name"
+        Me.cmbSalute.DisplayLayout.Bands(0).Columns("SalutationName").Header.Caption = "Salutation"
 
     End Sub
 
@@ -107,7 +107,7 @@ Partial Public Class frmContactAddEdit
             cmbPaymentType.DataBind()
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -155,7 +155,7 @@ Partial Public Class frmContactAddEdit
             cmbDefaultJob.DataBind()
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
