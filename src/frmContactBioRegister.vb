@@ -61,7 +61,7 @@ Public Class frmContactBioRegister
             UcGrid.MyGrid = dg
 
         Catch ex As Exception
-
+            MessageBox.Show("Unable to load the contact list. " & ex.Message, "Search Contacts", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -160,7 +160,7 @@ Public Class frmContactBioRegister
             ' so the Registered column is rebuilt from PERSON.
             PopulateDataGrid()
         Catch ex As Exception
-
+            MessageBox.Show("The fingerprint action could not be completed. " & ex.Message, "Fingerprint", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
