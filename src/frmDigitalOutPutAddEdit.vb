@@ -109,7 +109,7 @@ Public Class frmDigitalOutPutAddEdit
     ''' </summary>
     Private Sub SaveDevice(ByVal lngID As Long, ByVal strDeviceName As String, ByVal blnIsActive As Boolean, ByVal intOrder As Integer)
         Dim strSQL As String
-        ' Any exception from building or running the update is dropped here, so the Save handler
+        ' Any exception from building or running the update is reported here, so the Save handler
         ' still goes on to the remaining devices.
         Try
             strSQL = "UPDATE tDigitalOutput " & _
@@ -120,6 +120,7 @@ Public Class frmDigitalOutPutAddEdit
                       " WHERE(TriggerID = " & lngID & ")"
             nonquerySQL(strSQL)
         Catch ex As Exception
+            MessageBox.Show("Device " & intOrder & " could not be saved: " & ex.Message, "Save", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 #End Region
@@ -144,6 +145,7 @@ Public Class frmDigitalOutPutAddEdit
                     Me.Close()
             End Select
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 #End Region
