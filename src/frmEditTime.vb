@@ -142,6 +142,10 @@ Public Class frmEditTime
             dg.DataSource = ds
             dg.DataBind()
         Catch ex As Exception
+            dg.DataSource = Nothing
+            Dim frmMsg As New frmDialog("Search failed...", "The time records could not be loaded...", "OK", "", False)
+            frmMsg.ShowDialog()
+            frmMsg.Dispose()
         End Try
     End Sub
 
@@ -227,7 +231,9 @@ Public Class frmEditTime
                 PopulateDataGrid(False)
             End If
         Catch ex As Exception
-
+            Dim frmMsg As New frmDialog("Edit failed...", "The transaction editor could not be opened...", "OK", "", False)
+            frmMsg.ShowDialog()
+            frmMsg.Dispose()
         End Try
     End Sub
 
@@ -243,6 +249,7 @@ Public Class frmEditTime
         Dim frm As Form
         frm = New frmTimeSheetEnter()
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub btnViewTimeSheet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnViewTimeSheet.Click
@@ -250,6 +257,7 @@ Public Class frmEditTime
         ' The time sheet view opens for the date picked on this form.
         frm = New frmViewTimeSheet(CDate(DtDate.Value))
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 End Class
