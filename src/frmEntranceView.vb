@@ -22,7 +22,7 @@ Public Class frmEntranceView
 
         Dim ds As New DataSet
         Dim strSQLQuery As String
-        ' A failure is dropped without a message and the grid keeps what it held before.
+        ' A failure is shown in a message and the grid keeps what it held before.
         Try
 
             ' The day runs from 00:00:00 to 23:59:59 inclusive, newest first. An event whose Name
@@ -57,6 +57,7 @@ Public Class frmEntranceView
             UcGridNavigation921.MyGrid = dg
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -144,7 +145,7 @@ Public Class frmEntranceView
 
     ''' <summary>
     ''' Whichever item is clicked, the contact global is reset to 0 and the grid is reloaded.
-    ''' Failures are dropped without a message.
+    ''' Failures are shown in a message.
     ''' </summary>
     Private Sub UltraExplorerBar1_ItemClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles UltraExplorerBar1.ItemClick
         Dim objTimeSys As New clsTimeAndattendanceSystem
@@ -208,7 +209,7 @@ Public Class frmEntranceView
             PopulateDataGrid()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -227,7 +228,7 @@ Public Class frmEntranceView
 
     End Function
     ''' <summary>
-    ''' Returns the chosen day's time sheets for employees whose number starts with the given text.
+    ''' Returns the chosen day's time sheets for the employee whose number equals the given text.
     ''' There is one row per job on a sheet, ordered by employee and job start.
     ''' </summary>
     Private Function GetCSDataSet(ByVal strEmpNumber As String) As DataSet
@@ -247,7 +248,7 @@ Public Class frmEntranceView
         & "tJobTimeSheet ON tJobs.JobID = tJobTimeSheet.JobID RIGHT OUTER JOIN " _
         & "tTimeSheet INNER JOIN xContacts ON tTimeSheet.ContactID = xContacts.ContactID ON tJobTimeSheet.TimeSheetID = tTimeSheet.TimeSheetID " _
         & "WHERE (tTimeSheet.TimeSheetStartTime BETWEEN CONVERT(DATETIME, '" & Format(Me.dtDate.Value, "yyyy-MM-dd") & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(Me.dtDate.Value, "yyyy-MM-dd") & " 23:59:59', 102)) " _
-        & "AND (xContacts.ContactEmployeeNumber LIKE N'" & Replace(strEmpNumber, "'", "''") & "%') ORDER BY Employee_Number, tJobTimeSheet.JobTimeSheetStart"
+        & "AND (xContacts.ContactEmployeeNumber = N'" & Replace(strEmpNumber, "'", "''") & "') ORDER BY Employee_Number, tJobTimeSheet.JobTimeSheetStart"
 
 
         Return SQLHelper.ExecuteDataSet(gConnectionString, CommandType.Text, strSQLQuery, Nothing)
@@ -284,7 +285,7 @@ Public Class frmEntranceView
                    & "FROM tTransactions INNER JOIN tTransactionTypes ON tTransactions.TransactionTypeID = tTransactionTypes.TransactionTypeID " _
                    & "WHERE (tTransactions.TransactionDateTime BETWEEN CONVERT(DATETIME, '" & Format(dtstart, "yyyy-MM-dd HH:mm:ss") & "', 102) AND " _
                    & "CONVERT(DATETIME, '" & Format(dtEnd, "yyyy-MM-dd HH:mm:ss") & "', 102)) AND (tTransactions.ContactID = " & lngContactID & ") AND " _
-                   & "(tTransactionTypes.TransactionTypeDescription LIKE '%BREAK%')"
+                   & "(tTransactionTypes.TransactionTypeDescription LIKE '%BREAK%') ORDER BY tTransactions.TransactionDateTime"
 
 
             dstJobTimeSheet = SQLHelper.ExecuteDataSet(gConnectionString, CommandType.Text, strSQLQuery, Nothing)
@@ -334,11 +335,11 @@ Public Class frmEntranceView
 
             ' The fraction is read from the number's text, split at '.'. A whole number of hours
             ' has no '.', so it passes through unchanged, e.g. 120 stays 120.
-            strArr = Split(dblReturnValue, ".")
+            strArr = Split(dblReturnValue.ToString(System.Globalization.CultureInfo.InvariantCulture), ".")
 
             If strArr.Length = 2 Then
 
-                dblDp = CDbl("0." & strArr(1))
+                dblDp = Val("0." & strArr(1))
 
                 If dblDp <= 0.125 Then
                     dblReturnValue = CDbl(strArr(0))
@@ -447,7 +448,7 @@ Public Class frmEntranceView
 
                 ' Contacts with an empty employee number are skipped, because the time sheet query
                 ' matches on that number.
-                If String.IsNullOrEmpty(CStr(ds1.Tables(0).Rows(intI)("ContactEmployeeNumber"))) = False Then
+                If String.IsNullOrEmpty(ds1.Tables(0).Rows(intI)("ContactEmployeeNumber").ToString()) = False Then
 
 
                     If "DOEJAN" = ds1.Tables(0).Rows(intI)("ContactEmployeeNumber") Then
@@ -580,9 +581,9 @@ Public Class frmEntranceView
 
                                 dt.Rows.Add(dr)
 
+                                DoubleAtStartOfPeriod = DoubleAtStartOfPeriod - (nHours - TAndHalfAtStartOfPeriod - NormalAtStartOfPeriod)
                                 NormalAtStartOfPeriod = 0
                                 TAndHalfAtStartOfPeriod = 0
-                                DoubleAtStartOfPeriod = DoubleAtStartOfPeriod - (nHours - TAndHalfAtStartOfPeriod - NormalAtStartOfPeriod)
 
                             ElseIf BreakAtStartOfPeriod - TimeSheetBreak > NormalAtEndOfPeriod Then
 
@@ -599,8 +600,8 @@ Public Class frmEntranceView
                                 dt.Rows.Add(dr)
 
 
-                                NormalAtStartOfPeriod = 0
                                 TAndHalfAtStartOfPeriod = TAndHalfAtStartOfPeriod - (nHours - NormalAtStartOfPeriod)
+                                NormalAtStartOfPeriod = 0
 
                             ElseIf BreakAtStartOfPeriod - TimeSheetBreak <= NormalAtEndOfPeriod Then
 
@@ -634,11 +635,12 @@ Public Class frmEntranceView
             Next
 
             ' The table is added only after every employee has been handled, so an error anywhere
-            ' returns a DataSet with no table.
+            ' is passed on to the caller before any table is returned.
             ds.Tables.Add(dt)
 
 
         Catch ex As Exception
+            Throw
         End Try
 
         Return ds
@@ -917,7 +919,7 @@ Public Class frmEntranceView
     End Sub
 
     ''' <summary>
-    ''' Any IOException ends the export with no message. Other errors are shown in full.
+    ''' Any IOException ends the export with its message shown. Other errors are shown in full.
     ''' </summary>
     Private Sub ExportToExcel(ByVal strFileName As String)
         Dim strFilePath As String = strFileName
@@ -928,6 +930,7 @@ Public Class frmEntranceView
 
             If ex.Message.Contains("it is being used by another process.") Then
             End If
+            MsgBox(ex.Message)
         Catch ex As Exception
 
             MsgBox(ex.ToString)
