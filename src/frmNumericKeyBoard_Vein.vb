@@ -85,6 +85,7 @@ Public Class frmNumericKeyBoard_Vein
                         ' Identification is stopped before registration starts. The sleep blocks
                         ' the UI thread for half a second. The form stays open until
                         ' OnRegistration closes it.
+                        tmrClose.Enabled = False
                         axBioPlugInControl.StopActiveIdentification()
                         Threading.Thread.Sleep(500)
                         axBioPlugInControl.RegisterPrint(CStr(intPersonID))
@@ -96,6 +97,7 @@ Public Class frmNumericKeyBoard_Vein
                 Me.Close()
             End If
         Catch ex As Exception
+            MessageBox.Show("btnEnter_Click - " & ex.Message)
         End Try
 
     End Sub
@@ -154,8 +156,10 @@ Public Class frmNumericKeyBoard_Vein
         ' again.
         If gMultiscan Then
             tmrClose.Enabled = False
-            tmrClose.Interval = intClosingFormTimer
-            tmrClose.Enabled = True
+            If intClosingFormTimer > 0 Then
+                tmrClose.Interval = intClosingFormTimer
+                tmrClose.Enabled = True
+            End If
 
             ' Anything not matched below is taken as a numeric contact ID; a non-numeric result
             ' makes CLng throw here.
@@ -220,7 +224,7 @@ Public Class frmNumericKeyBoard_Vein
 
             End Select
         Else
-            If data.Result = -1 Then
+            If Not IsNumeric(data.Result) OrElse CLng(data.Result) <= 0 Then
                 ' Invalid User
                 'Show modal dialog
                 Dim clsDialog As New frmDialog("Invalid User", "Can not register user... Do you want to try again", "Yes", "No", True)
