@@ -1,12 +1,27 @@
 Imports Infragistics.Win.UltraWinGrid
+Imports System.Globalization
 
 Partial Public Class frmPaymentTypeAddEdit
     Inherits System.Windows.Forms.Form
 
     Private Sub SaveData()
         Dim strSQL As String
-        Dim dblOthers As Double = 24 - CDbl(txtNormal.Text)
+        Dim dblOthers As Double
         Try
+            For Each ctlHours As System.Windows.Forms.Control In New System.Windows.Forms.Control() { _
+                    txtNormal, txtHalf, txtTwo, txtTwoHalf, txtDefaultBreak, txtBreakApply, _
+                    txtSatNormal, txtSatOneHalf, txtSatTwo, txtSatTwoHalf, txtSatDefaultBreak, txtSatBreakApply, _
+                    txtSunNormal, txtSunOneHalf, txtSunTwo, txtSunTwoHalf, txtSunDefaultBreak, txtSunBreakApply, _
+                    txtPublicNormal, txtPublicOneHalf, txtPublicTwo, txtPublicTwoHalf, txtPublicDefaultBreak, txtPublicBreakApply, _
+                    txtFriNormal, txtFriOneHalf, txtFriTwo, txtFriTwoHalf, txtFriDefaultBreak, txtFriBreakApply, _
+                    txtPaidBreak, txtFriPaidBreak, txtSatPaidBreak, txtSunPaidBreak, txtPubPaidBreak, _
+                    txtFixHours, txtFriFixHours, txtSatFixHours, txtSunFixHours, txtPubFixHours}
+                Dim dblCheck As Double
+                If Not Double.TryParse(ctlHours.Text, NumberStyles.Float, CultureInfo.InvariantCulture, dblCheck) Then
+                    Throw New FormatException("'" & ctlHours.Text & "' is not a valid number.")
+                End If
+            Next
+            dblOthers = 24 - CDbl(txtNormal.Text)
 
             If lngID > 0 Then
 
