@@ -304,6 +304,7 @@ Public Class frmSerialConfig
             ' CStr on a Boolean gives "True" or "False", which the CBool call on load accepts.
             clsAppConfigSettings.WriteSetting("RelayEnable", CStr(chkEnable.Checked))
         Catch ex As Exception
+            MessageBox.Show("Settings were not saved: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
