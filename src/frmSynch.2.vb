@@ -12,8 +12,8 @@ Partial Public Class frmSynch
     ''' Fetches the templates for strWebPassword and inserts or updates each row locally. A Nothing
     ''' result shows an error in lblMsg and returns. An empty table returns without touching the
     ''' status label or progress bar. A failing row is reported in a message box and the loop moves
-    ''' on to the next row. Any other failure reaches the caller as an ApplicationException with no
-    ''' message or inner exception.
+    ''' on to the next row. Any other failure reaches the caller as an ApplicationException carrying
+    ''' the original message and inner exception.
     ''' </summary>
     Private Sub DownLoadTEMPLATES()
         '----------------------------------------------------------------
@@ -101,7 +101,7 @@ Partial Public Class frmSynch
             End Using
 
         Catch exp As Exception
-            Throw New ApplicationException()
+            Throw New ApplicationException("DownLoadTEMPLATES: Error downloading table ""TEMPLATES"": " & exp.Message, exp)
         End Try
     End Sub
 
