@@ -492,15 +492,23 @@ Partial Public Class frmSynch
                         xJobsStartDate = CType(ds.Tables(0).Rows(i).Item(2), DateTime)
                         xJobsHasEndDate = CType(ds.Tables(0).Rows(i).Item(3), Boolean)
                         ' EndDate is read as a String whatever HasEndDate says. A DBNull here
-                        ' throws even for jobs that have no end date.
-                        xJobsEndDate = CType(ds.Tables(0).Rows(i).Item(4), String)
+                        ' is passed on as Nothing.
+                        If ds.Tables(0).Rows(i).Item(4) Is DBNull.Value Then
+                            xJobsEndDate = Nothing
+                        Else
+                            xJobsEndDate = CType(ds.Tables(0).Rows(i).Item(4), String)
+                        End If
                         xJobsAttributes = CType(ds.Tables(0).Rows(i).Item(5), String)
-                        xJobsxClientServerID = CType(ds.Tables(0).Rows(i).Item(6), Nullable(Of Decimal))
+                        If ds.Tables(0).Rows(i).Item(6) Is DBNull.Value Then
+                            xJobsxClientServerID = Nothing
+                        Else
+                            xJobsxClientServerID = CType(ds.Tables(0).Rows(i).Item(6), Nullable(Of Decimal))
+                        End If
                         xJobsFollowUpCall = CType(ds.Tables(0).Rows(i).Item(7), Boolean)
                         ' The follow-up date must be non-null even when FollowUpCall is False, or
                         ' the row fails.
                         xJobsFollowUpCallDate = CType(ds.Tables(0).Rows(i).Item(8), DateTime)
-                        ' Only the status column is guarded against DBNull.
+                        ' The status column is also guarded against DBNull.
                         If ds.Tables(0).Rows(i).Item(9) Is DBNull.Value Then
                             ' The target is a String, so this stores "0". A job without a status
                             ' reaches insert or update as "0", not as Nothing.
