@@ -51,14 +51,14 @@ Public Class frmViewTimeSheet
             dt.Columns.Add(dcAbsent)
 
             'Return all the staff members
-            selectSQL = "SELECT tTransactions.ContactID, xContacts.ContactFirstName, xContacts.ContactLastName " & _
+            selectSQL = "SELECT DISTINCT tTransactions.ContactID, xContacts.ContactFirstName, xContacts.ContactLastName " & _
                         "FROM tTransactionTypes INNER JOIN tTransactions ON tTransactionTypes.TransactionTypeID = tTransactions.TransactionTypeID INNER JOIN xContacts ON tTransactions.ContactID = xContacts.ContactID " & _
                         "WHERE (tTransactions.TransactionDateTime BETWEEN CONVERT(DATETIME, '" & Format(dtDate, "yyyy-MM-dd") & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(dtDate, "yyyy-MM-dd") & " 23:59:59', 102)) " & _
                         "AND (tTransactionTypes.TransactionTypeDescription = 'Start Shift') " & _
                         "ORDER BY xContacts.ContactLastName, xContacts.ContactFirstName"
 
-            ' Each Start Shift record inside the day window (00:00:00 to 23:59:59) gives one row,
-            ' so a staff member with two Start Shift records that day is processed twice.
+            ' Each staff member with a Start Shift record inside the day window (00:00:00 to 23:59:59)
+            ' gives one row, however many Start Shift records they have that day.
             dsTemp = mdlGeneralMethods.returnSQLDataset(selectSQL, "xContacts", "")
 
             Dim p1, p2 As String
@@ -89,6 +89,7 @@ Public Class frmViewTimeSheet
                 dtEndJob = datEmpty
                 dtStartDay = datEmpty
                 dtEndDay = datEmpty
+                strAbsent = ""
 
                 For d As Integer = 0 To dsTemp2.Tables(0).Rows.Count - 1
 
@@ -142,6 +143,7 @@ Public Class frmViewTimeSheet
             dsFilter.Tables.Add(dt)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
 
