@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.IO
+Imports System.Text.RegularExpressions
 ''' <summary>
 ''' Handles a failed database connection at startup. The first run offers to create the database or
 ''' reconfigure; later runs offer only to reconfigure.
@@ -117,15 +118,13 @@ Module mdlStartUpCheckFirstTimeRun
         Try
             strExecuteSQL = GetFileContents(gStrCreateDBFilePath)
             If strExecuteSQL.Length > 0 Then
-                ' GO is a batch separator that SqlClient does not accept, so it is turned into a
-                ' line break and the script runs as one batch. Replace is case-sensitive, so only
-                ' upper-case GO is affected.
-                strExecuteSQL = strExecuteSQL.Replace("GO", vbCrLf)
+                ' GO is a batch separator that SqlClient does not accept, so the script is split
+                ' on lines holding only GO and each batch runs in turn on one connection.
                 ' The preset file paths in the script must match gStrPresetDBFilePath and
                 ' gStrPresetDBLogPath exactly, or no replacement takes place.
                 strExecuteSQL = strExecuteSQL.Replace(gStrPresetDBFilePath, gStrDBFilePath)
                 strExecuteSQL = strExecuteSQL.Replace(gStrPresetDBLogPath, gStrDBLogPath)
-                SQLHelper.ExecuteNonQuery(strConnectionString, CommandType.Text, strExecuteSQL)
+                ExecuteScriptBatches(strConnectionString, strExecuteSQL)
             Else
                 ReturnValue = False
             End If
@@ -149,10 +148,9 @@ Module mdlStartUpCheckFirstTimeRun
         Try
             strExecuteSQL = GetFileContents(gStrCreateDBFilePath)
             If strExecuteSQL.Length > 0 Then
-                strExecuteSQL = strExecuteSQL.Replace("GO", vbCrLf)
                 strExecuteSQL = strExecuteSQL.Replace(gStrPresetDBFilePath, gStrDBFilePath)
                 strExecuteSQL = strExecuteSQL.Replace(gStrPresetDBLogPath, gStrDBLogPath)
-                SQLHelper.ExecuteNonQuery(strConnectionString, CommandType.Text, strExecuteSQL)
+                ExecuteScriptBatches(strConnectionString, strExecuteSQL)
             Else
                 ReturnValue = False
             End If
@@ -176,8 +174,7 @@ Module mdlStartUpCheckFirstTimeRun
         Try
             strExecuteSQL = GetFileContents(gStrCreateTableFilePath)
             If strExecuteSQL.Length > 0 Then
-                strExecuteSQL = strExecuteSQL.Replace("GO", vbCrLf)
-                SQLHelper.ExecuteNonQuery(strConnectionString, CommandType.Text, strExecuteSQL)
+                ExecuteScriptBatches(strConnectionString, strExecuteSQL)
                 ConnectionString = strConnectionString
             Else
                 ReturnValue = False
@@ -201,8 +198,7 @@ Module mdlStartUpCheckFirstTimeRun
         Try
             strExecuteSQL = GetFileContents(gStrCreateTableFilePath)
             If strExecuteSQL.Length > 0 Then
-                strExecuteSQL = strExecuteSQL.Replace("GO", vbCrLf)
-                SQLHelper.ExecuteNonQuery(strConnectionString, CommandType.Text, strExecuteSQL)
+                ExecuteScriptBatches(strConnectionString, strExecuteSQL)
                 ConnectionString = strConnectionString
             Else
                 ReturnValue = False
@@ -235,6 +231,19 @@ Module mdlStartUpCheckFirstTimeRun
 
         Return strContents
     End Function
+
+    Private Sub ExecuteScriptBatches(ByVal strConnectionString As String, ByVal strScript As String)
+        Using cn As New SqlConnection(strConnectionString)
+            cn.Open()
+            For Each strBatch As String In Regex.Split(strScript, "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
+                If strBatch.Trim.Length > 0 Then
+                    Using cmd As New SqlCommand(strBatch, cn)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End If
+            Next
+        End Using
+    End Sub
 
 
 End Module
