@@ -240,7 +240,7 @@ Public Class frmByDailyReport
             "tTimeSheet INNER JOIN xContacts ON tTimeSheet.ContactID = xContacts.ContactID ON tJobTimeSheet.TimeSheetID = tTimeSheet.TimeSheetID " & _
             "WHERE (tTimeSheet.TimeSheetStartTime BETWEEN CONVERT(DATETIME, '" & Format(dtDate.Value, "yyyy-MM-dd") & " 00:00:00', 102) " & _
             "AND CONVERT(DATETIME, '" & Format(dtDate.Value, "yyyy-MM-dd") & " 23:59:59', 102)) " & _
-            "AND (xContacts.ContactEmployeeNumber LIKE N'" & Replace(strEmpNumber, "'", "''") & "%') " & _
+            "AND (xContacts.ContactEmployeeNumber = N'" & Replace(strEmpNumber, "'", "''") & "') " & _
             "ORDER BY Employee_Number, tJobTimeSheet.JobTimeSheetStart"
 
         dsData = SQLHelper.ExecuteDataSet(gConnectionString, CommandType.Text, sbSQL, Nothing)
@@ -268,7 +268,7 @@ Public Class frmByDailyReport
                     "ON tTransactions.TransactionTypeID = tTransactionTypes.TransactionTypeID " & _
                     "WHERE (tTransactions.TransactionDateTime BETWEEN CONVERT(DATETIME, '" & Format(dtstart, "yyyy-MM-dd HH:mm:ss") & "', 102) " & _
                     "AND CONVERT(DATETIME, '" & Format(dtEnd, "yyyy-MM-dd HH:mm:ss") & "', 102)) AND (tTransactions.ContactID = " & lngContactID & ") AND " & _
-                    "(tTransactionTypes.TransactionTypeDescription LIKE '%BREAK%')"
+                    "(tTransactionTypes.TransactionTypeDescription LIKE '%BREAK%') ORDER BY tTransactions.TransactionDateTime"
 
             dsData = SQLHelper.ExecuteDataSet(gConnectionString, CommandType.Text, sbSQL, Nothing)
 
@@ -308,13 +308,12 @@ Public Class frmByDailyReport
         Dim dblAns As Double
         Try
             dblAns = dblValue / 60
-            ' The Double becomes text with the current culture, so the split finds a fraction only
-            ' where the decimal separator is a dot. Whole hours, or any other separator, give one
-            ' part and the hours pass through unrounded, e.g. 480 minutes stays 480.
-            sArray = Split(dblAns, ".")
+            ' The Double becomes culture-invariant text, so the split finds the fraction at the
+            ' dot. Whole hours give one part and pass through unchanged, e.g. 480 minutes stays 480.
+            sArray = Split(dblAns.ToString(System.Globalization.CultureInfo.InvariantCulture), ".")
             If sArray.Length = 2 Then
 
-                dblDecimal = CDbl("0." & sArray(1))
+                dblDecimal = Val("0." & sArray(1))
 
                 ' Rounds the fraction of an hour to the nearest quarter, ties going down. 100
                 ' minutes is 1.667 h, which becomes 1.75 h and returns 105. 67 minutes is 1.117 h,
@@ -474,12 +473,12 @@ Public Class frmByDailyReport
                                 dblTotalTime = RoundNearestQuarter(dblTotalTime)
 
                             Else
-                                ' With no job code, the whole timesheet span less the timesheet
-                                ' break is used for both the running total and this row.
+                                ' With no job code, the whole timesheet span is the running total,
+                                ' and that span less the timesheet break is this row.
                                 dblShiftStart = DateDiff(DateInterval.Minute, dsData.Tables(0).Rows(j).Item("TimeSheetStartTime"), _
-                                                         dsData.Tables(0).Rows(j).Item("TimeSheetEndTime")) - dblExpectedBreak
+                                                         dsData.Tables(0).Rows(j).Item("TimeSheetEndTime"))
                                 dblShiftStart = RoundNearestQuarter(dblShiftStart)
-                                dblTotalTime = dblShiftStart
+                                dblTotalTime = dblShiftStart - dblExpectedBreak
                                 dblTotalTime = RoundNearestQuarter(dblTotalTime)
                             End If
 
@@ -538,9 +537,9 @@ Public Class frmByDailyReport
                                 NewRow(dcAdjDouble_Half) = ""
 
                                 dsTable.Rows.Add(NewRow)
+                                dblDouble -= (dblTotalTime - dblHalf - dblNormal)
                                 dblNormal = 0
                                 dblHalf = 0
-                                dblDouble -= (dblTotalTime - dblHalf - dblNormal)
 
                             ElseIf dblShiftStart - dblExpectedBreak > dblExpectedNormal Then
 
@@ -561,8 +560,8 @@ Public Class frmByDailyReport
                                 NewRow(dcAdjDouble_Half) = ""
 
                                 dsTable.Rows.Add(NewRow)
-                                dblNormal = 0
                                 dblHalf -= (dblTotalTime - dblNormal)
+                                dblNormal = 0
 
                             ElseIf dblShiftStart - dblExpectedBreak <= dblExpectedNormal Then
 
