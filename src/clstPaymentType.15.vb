@@ -856,19 +856,17 @@ Partial Friend NotInheritable Class clstPaymentType
 
     ' Allows only column names, brackets, commas, dots, spaces and sort keywords.
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' Nothing is returned unchanged without any check. An empty string also passes, because
-        ' the loop has no characters to test.
+        ' Nothing is returned unchanged without any check.
         If strOrderBy Is Nothing Then Return strOrderBy
 
-        For Each chOrderBy As Char In strOrderBy
-            ' Each character must be a letter, a digit or one of "[]_,. ". So
-            ' "[PaymentTypeDescription] DESC, [PaymentTypeID]" passes, while text holding a quote,
-            ' semicolon, hyphen or parenthesis throws before it reaches the statement.
-            ' Char.IsLetterOrDigit accepts any Unicode letter, not only ASCII ones.
-            If Not (Char.IsLetterOrDigit(chOrderBy) OrElse "[]_,. ".IndexOf(chOrderBy) >= 0) Then
-                Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-            End If
-        Next ' chOrderBy
+        ' Each item must be a column name, optionally bracketed or dotted, with an optional ASC or
+        ' DESC. So "[PaymentTypeDescription] DESC, [PaymentTypeID]" passes, while text holding a
+        ' quote, semicolon, hyphen, parenthesis or a further word throws before it reaches the
+        ' statement.
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", _
+                System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+        End If
 
         Return strOrderBy
     End Function
