@@ -87,6 +87,19 @@ Public Class BackEndTests
             ' Ann's 465 minutes: 07:00-12:00 less a 15 minute break, then 12:00-15:30 less 30.
             Assert.Equal(New String() {"E1001 4001CS 285 0", "E1001 4002SS 180 0", "E1002 4003CS 480 0", "E1003  480 0"}, strRows)
         End Using
+
+        ' A number that begins another's shows only its own day, and jobs past the normal hours
+        ' fill time and a half, then double time, in turn (8 normal hours, 2 at 1.5 and 4 at 2).
+        Dim dtDay As New Date(2026, 11, 4)
+        Dim lngBandsID As Long = ClockedContact(dtDay, JobID("4001CS"), acAction.Start_Shift, "07:00", acAction.Start_Job, "07:00", acAction.End_Job, "12:00", acAction.Start_Job, "12:00", acAction.End_Job, "16:00", acAction.Start_Job, "16:00", acAction.End_Job, "19:00", acAction.End_Shift, "19:00")
+        nonquerySQL("UPDATE xContacts SET ContactEmployeeNumber = N'Q123', PaymentTypeID = " & executescalarSQL("INSERT INTO tPaymentType (PaymentTypeDescription, PaymentTypeNormalHours, PaymentTypeOneHalf, PaymentTypeTwo) VALUES ('Bands', 8, 2, 4); select scope_identity()") & " WHERE (ContactID = " & lngBandsID & ")")
+        Call New clsTimeAndattendanceSystem().ReconcileTransactions(lngBandsID)
+        nonquerySQL("UPDATE xContacts SET ContactEmployeeNumber = N'Q12' WHERE (ContactID = " & ClockedContact(dtDay, 0, acAction.Start_Shift, "08:00", acAction.End_Shift, "16:00") & ")")
+        Using frm As frmByDailyReport = Shown(New frmByDailyReport())
+            frm.dtDate.Value = dtDay
+            frm.btnSearch.PerformClick()
+            Assert.Equal(New String() {"Q12  480 0 0", "Q123 4001CS 300 0 0", "Q123 4001CS 180 60 0", "Q123 4001CS 0 60 120"}, frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Select(Function(r) Cell(r, "Employee_Number") & " " & Cell(r, "Job_Code") & " " & Cell(r, "Normal") & " " & Cell(r, "Time_Half") & " " & Cell(r, "Double_")).ToArray())
+        End Using
     End Sub
 
     <Fact>
@@ -149,12 +162,18 @@ Public Class BackEndTests
 
     <Fact>
     Public Sub JobReportsTotalEachCarbonSteelJobAndBreakItDownByPerson()
-        Using frm As frmByJobsReport = Shown(New frmByJobsReport())
-            frm.dtFrom.Value = m_dtMonday
-            frm.dtTo.Value = m_dtMonday.AddDays(6)
-            frm.btnSearch.PerformClick()
-            Assert.Equal(New String() {"4001CS 28.75", "4003CS 32.00"}, frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Select(Function(r) Cell(r, "Number") & " " & Cell(r, "JobTotal")).ToArray())
-        End Using
+        ' A completed job shows the day it was completed.
+        nonquerySQL("UPDATE tJobs SET JobIsComplete = 1, JobCompeteDate = '2026-12-11T00:00:00' WHERE (JobNumber = N'4003CS')")
+        Try
+            Using frm As frmByJobsReport = Shown(New frmByJobsReport())
+                frm.dtFrom.Value = m_dtMonday
+                frm.dtTo.Value = m_dtMonday.AddDays(6)
+                frm.btnSearch.PerformClick()
+                Assert.Equal(New String() {"4001CS 28.75 ", "4003CS 32.00 11/12/2026"}, frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Select(Function(r) Cell(r, "Number") & " " & Cell(r, "JobTotal") & " " & Cell(r, "Complete Date")).ToArray())
+            End Using
+        Finally
+            nonquerySQL("UPDATE tJobs SET JobIsComplete = 0, JobCompeteDate = NULL WHERE (JobNumber = N'4003CS')")
+        End Try
         Using frm As frmByJobBreakDownReport = Shown(New frmByJobBreakDownReport())
             frm.dtFrom.Value = m_dtMonday
             frm.dtTo.Value = m_dtMonday.AddDays(6)

@@ -80,6 +80,19 @@ Public Class KioskEntranceTests
         Dim lstComments As List(Of String) = Clockings(lngContactID).ConvertAll(Function(s) s.Substring(6))
         lstComments.Sort()
         Assert.Equal(New String() {"End Break Auto - Valid ", "End Shift Auto - Valid ", "End Shift Valid ", "Start Break Valid ", "Start Shift Auto - Valid "}, lstComments)
+
+        ' A contact's first clocking starts the shift and puts it on site; the newest on-site
+        ' record is the one found, and a started job is ended.
+        Dim lngFirstID As Long = NewContact(True, strCode)
+        Assert.Equal("Start Shift", clstTransactions.AutoInsert(strCode))
+        Dim lngOnSiteID As Long = clstContactOnSite.GetID(lngFirstID)
+        Assert.NotEqual(0L, lngOnSiteID)
+        clstContactOnSite.Insert(Now.AddDays(-1), lngFirstID, True, True)
+        Assert.Equal(lngOnSiteID, clstContactOnSite.GetID(lngFirstID))
+        Thread.Sleep(50)
+        SaveTransactionRecord(lngFirstID, Now, acAction.Start_Job, 0)
+        Thread.Sleep(50)
+        Assert.Equal("End Job", clstTransactions.AutoInsert(strCode))
     End Sub
 
     <Theory>
