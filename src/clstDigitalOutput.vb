@@ -102,7 +102,7 @@ Friend NotInheritable Class clstDigitalOutput
     ''' <summary>
     ''' Inserts a record into the table "tDigitalOutput".
     ''' Creates and manages its own connection.
-    ''' [TriggerID] is assumed not to be an autoincrementing field.
+    ''' [TriggerID] is an identity column, written under IDENTITY_INSERT.
     ''' </summary>
     ''' <param name="decTriggerID">[TriggerID] (decimal)</param>
     ''' <param name="strTriggerName">[TriggerName] (varchar)</param>
@@ -119,8 +119,7 @@ Friend NotInheritable Class clstDigitalOutput
         )
 
         ' The caller supplies TriggerID, so no key is read back. If the ID is already taken,
-        ' or the column rejects explicit values, the insert fails at ExecuteNonQuery and the
-        ' Catch reports it as an insert error.
+        ' the insert fails at ExecuteNonQuery and the Catch reports it as an insert error.
         Dim strSQL As String
         Dim scConnection As SqlConnection
         Dim scCommand As SqlCommand
@@ -131,7 +130,7 @@ Friend NotInheritable Class clstDigitalOutput
             scConnection = New SqlConnection(gConnectionString)
             scConnection.Open()
 
-            scCommand = New SqlCommand(strSQL, scConnection)
+            scCommand = New SqlCommand("SET IDENTITY_INSERT [tDigitalOutput] ON; " & strSQL & "; SET IDENTITY_INSERT [tDigitalOutput] OFF", scConnection)
 
             With scCommand
                 ' The ID is passed through as a Decimal parameter, with the same type as the

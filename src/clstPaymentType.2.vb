@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clstPaymentType
 
                 sqlConnection.Open()
 
-                Using sqlCommand As New SqlClient.SqlCommand(strSQL, sqlConnection)
+                Using sqlCommand As New SqlClient.SqlCommand("SET IDENTITY_INSERT [tPaymentType] ON; " & strSQL & "; SET IDENTITY_INSERT [tPaymentType] OFF", sqlConnection)
 
                     With sqlCommand.Parameters
 

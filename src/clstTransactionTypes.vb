@@ -92,7 +92,7 @@ Friend NotInheritable Class clstTransactionTypes
 
                 scConnection.Open()
 
-                Using scCommand As New SqlClient.SqlCommand(strNonQuery, scConnection)
+                Using scCommand As New SqlClient.SqlCommand("SET IDENTITY_INSERT [tTransactionTypes] ON; " & strNonQuery & "; SET IDENTITY_INSERT [tTransactionTypes] OFF", scConnection)
 
                     ' The ID goes out as Decimal, the same type every other method in this class
                     ' uses for TransactionTypeID.

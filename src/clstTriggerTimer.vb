@@ -101,8 +101,8 @@ Friend NotInheritable Class clstTriggerTimer
 
     ''' <summary>
     ''' Inserts a timer with a caller-chosen TriggerTimerID instead of a generated one, and returns
-    ''' nothing. If TriggerTimerID is an identity column, SQL Server accepts an explicit value only
-    ''' while IDENTITY_INSERT is ON for tTriggerTimer in the executing session.
+    ''' nothing. TriggerTimerID is an identity column, so the statement switches IDENTITY_INSERT
+    ''' on for tTriggerTimer around the insert.
     ''' </summary>
     Friend Shared Sub Insert(ByVal decTriggerTimerID As Decimal, ByVal decTriggerID As Decimal, ByVal dtTriggerTimerOnTime As DateTime, ByVal decTriggerTimerDuration As Decimal, ByVal blnTriggerTimerIsActive As Boolean, ByVal blnTriggerTimerMon As Nullable(Of Boolean), ByVal blnTriggerTimerTues As Nullable(Of Boolean), ByVal blnTriggerTimerWed As Nullable(Of Boolean), ByVal blnTriggerTimerThurs As Nullable(Of Boolean), ByVal blnTriggerTimerFri As Nullable(Of Boolean), ByVal blnTriggerTimerSat As Nullable(Of Boolean), ByVal blnTriggerTimerSun As Nullable(Of Boolean))
         Try
@@ -111,7 +111,7 @@ Friend NotInheritable Class clstTriggerTimer
             Using scConnection As New SqlClient.SqlConnection(gConnectionString)
                 scConnection.Open()
 
-                Using scCommand As New SqlClient.SqlCommand(strInsertSQLStatement, scConnection)
+                Using scCommand As New SqlClient.SqlCommand("SET IDENTITY_INSERT [tTriggerTimer] ON; " & strInsertSQLStatement & "; SET IDENTITY_INSERT [tTriggerTimer] OFF", scConnection)
                     scCommand.Parameters.Add("@TriggerTimerID", SqlDbType.Decimal).Value = decTriggerTimerID
                     scCommand.Parameters.Add("@TriggerID", SqlDbType.Decimal).Value = decTriggerID
                     scCommand.Parameters.Add("@TriggerTimerOnTime", SqlDbType.DateTime).Value = dtTriggerTimerOnTime

@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsxContacts
 
 			Using sqlConnection As New SqlClient.SqlConnection(gConnectionString)
 				sqlConnection.Open()
-				Using sqlCommand As New SqlClient.SqlCommand(strSQLCommand, sqlConnection)
+				Using sqlCommand As New SqlClient.SqlCommand("SET IDENTITY_INSERT [xContacts] ON; " & strSQLCommand & "; SET IDENTITY_INSERT [xContacts] OFF", sqlConnection)
 					With sqlCommand
 						.Parameters.Add("@ContactID", SqlDbType.BigInt).Value = lngContactID
 						.Parameters.Add("@ContactCode", SqlDbType.NVarChar).Value = strContactCode
