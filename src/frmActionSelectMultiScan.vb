@@ -38,7 +38,7 @@ Public Class frmActionSelectMultiscan
     ''' <summary>
     ''' Clears any earlier scan so it is not carried into the action chosen here.
     ''' </summary>
-    Private Sub frmActionSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmActionSelectMultiscan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         g_strScannedCode = ""
     End Sub
     Private Sub btnTimesheet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

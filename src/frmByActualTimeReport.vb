@@ -416,7 +416,7 @@ Public Class frmByActualTimeReport
         Return bolRecordFound
 
     End Function
-    Private Sub frmByDailyView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmByActualTimeReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim db As New clsTimeAndattendanceSystem
         Dim intWeekDay As Integer
 

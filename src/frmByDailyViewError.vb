@@ -707,7 +707,7 @@ Public Class frmByDailyViewError
     ''' Defaults the date to yesterday and loads the grid, then applies permissions. Viewer loses
     ''' Add and Edit. Administrator, User and any other value keep every item.
     ''' </summary>
-    Private Sub frmByDailyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmByDailyViewError_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Set before PopulateDataGrid, so the first query already uses yesterday.
         dtDate.Value = Now.AddDays(-1)
         PopulateDataGrid()

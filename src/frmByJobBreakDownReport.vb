@@ -335,7 +335,7 @@ Public Class frmByJobBreakDownReport
     ''' PopulateDataGrid before PopulateCombo has given the combo a value. That first pass takes the
     ''' "SS" branch, and the grid is rebuilt once the combo holds "Carbon Steel".
     ''' </summary>
-    Private Sub frmByJobsView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmByJobBreakDownReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim clsTaS As New clsTimeAndattendanceSystem
         chkViewHrMin.Checked = False
         chkViewHrMin.Visible = False

@@ -265,7 +265,7 @@ Public Class frmByJobsReport
 
     End Sub
 
-    Private Sub frmByJobsView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmByJobsReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim tAtt As New clsTimeAndattendanceSystem
         Dim indexParent As Integer
 

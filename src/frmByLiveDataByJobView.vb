@@ -229,7 +229,7 @@ Handles dg.InitializeRow
     ''' The dates must be set before PopulateDataGrid, because the query reads them. The defaults
     ''' run from yesterday through today.
     ''' </summary>
-    Private Sub frmByDailyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmByLiveDataByJobView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         ' get dates

@@ -632,7 +632,7 @@ Public Class frmByPeriodReport
 
     End Sub
 
-    Private Sub frmByDailyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmByPeriodReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim cAppFunc As New clsApplicationDatabaseFunctions
         ' The start is the 1st of the current month at midnight, in any culture.
         dtFromDate.Value = New Date(Now().Year, Now().Month, 1)

@@ -801,7 +801,7 @@ Public Class frmByWeeklyView
     ''' The splitter leaves about 200 pixels for the explorer bar. dtDate is moved by the day offset
     ''' from CheckStartOfWeekDay before the first load.
     ''' </summary>
-    Private Sub frmByDailyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmByWeeklyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim oAttend As New clsTimeAndattendanceSystem
         Dim intDay As Integer
         Dim intyou As Integer = Me.Width

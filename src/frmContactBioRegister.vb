@@ -101,7 +101,7 @@ Public Class frmContactBioRegister
         axBioPlugIn.Dispose()
     End Sub
 
-    Private Sub frmCompanyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmContactBioRegister_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         PopulateDataGrid()
     End Sub
 

@@ -125,7 +125,7 @@ Public Class frmDigitalOutPutAddEdit
     End Sub
 #End Region
 #Region "Events"
-    Private Sub frmDeviceAddEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDigitalOutPutAddEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PopulateForm()
     End Sub
     Private Sub UltraExplorerBar1_ItemClick(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles UltraExplorerBar1.ItemClick

@@ -174,7 +174,7 @@ Public Class frmEditTime
     ''' DtDate is set before the first query reads it. The action text is still the designer's
     ''' "Select...", so the first query filters on that text.
     ''' </summary>
-    Private Sub frmCompanyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEditTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "Edit Time"
         DtDate.Value = Now
         PopulateCombo()

@@ -277,7 +277,7 @@ Public Class frmTransactionUserAddEdit
 
 #Region "Event Handlers"
 
-    Private Sub frmTransactionAddEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTransactionUserAddEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         dtDate.Value = Now
         ' These defaults are set before the combos are bound. PopulateForm overwrites them when an

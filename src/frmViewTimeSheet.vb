@@ -206,7 +206,7 @@ Public Class frmViewTimeSheet
 
     End Sub
 
-    Private Sub frmCompanyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmViewTimeSheet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Text = "View Time Sheet"
         ' The date comes from the constructor and cannot be changed on this form.
         DtDate.Value = dt
