@@ -87,7 +87,7 @@ Public Class frmByJobsReport
         Return dbCurrentTotal
     End Function
 
-    Private Function FromatedDataset(ByVal dsJobs As DataSet) As DataSet
+    Private Function FormattedDataset(ByVal dsJobs As DataSet) As DataSet
         Dim dsReport As DataSet = New DataSet()
         Try
             Dim dbParentTable As DataTable = New DataTable("Jobs")
@@ -131,7 +131,7 @@ Public Class frmByJobsReport
     End Function
 
     Private Sub PopulateDataGrid()
-        Dim ds, ds1, dsFormatedOutput As DataSet
+        Dim ds, ds1, dsFormattedOutput As DataSet
         Dim dsReport As DataSet = New DataSet()
         Dim strSQL As String
         Dim strJobType As String
@@ -161,10 +161,10 @@ Public Class frmByJobsReport
 
             ds = mdlGeneralMethods.returnSQLDataset(strSQL, "Job", "")
 
-            dsFormatedOutput = FromatedDataset(ds)
+            dsFormattedOutput = FormattedDataset(ds)
 
 
-            dg.DataSource = dsFormatedOutput
+            dg.DataSource = dsFormattedOutput
             dg.DataBind()
 
             'Set Next and Previous buttons as per number of rows
@@ -180,7 +180,7 @@ Public Class frmByJobsReport
         dg.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Rounded1Etched
         e.Layout.Override.RowSizing = RowSizing.AutoFixed
         e.Layout.Bands(0).AutoPreviewEnabled = True
-        ' These keys must match the column names created in FromatedDataset.
+        ' These keys must match the column names created in FormattedDataset.
         dg.DisplayLayout.Bands(0).Columns("Number").Header.Caption = "Job Number"
         dg.DisplayLayout.Bands(0).Columns("Number").Width = 200
         dg.DisplayLayout.Bands(0).Columns("Description").Header.Caption = "Description"
@@ -237,7 +237,7 @@ Public Class frmByJobsReport
                 Case 0
                     ' JobTimeSheetTotal is treated as minutes, so the sum is divided by 60 and
                     ' rounded to two places. This replaces the raw minute sum stored by
-                    ' FromatedDataset. For example, 150 minutes gives 2.5 and 120 minutes gives 2,
+                    ' FormattedDataset. For example, 150 minutes gives 2.5 and 120 minutes gives 2,
                     ' which becomes "2.00".
                     strTotal = Math.Round(GetJobTotalWithinPeriod(e.Row.Cells("JobID").Value, dtFrom.Value, dtTo.Value) / 60, 2)
                     If InStr(strTotal, ".") <= 0 Then

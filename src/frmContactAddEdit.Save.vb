@@ -9,7 +9,7 @@ Partial Public Class frmContactAddEdit
     Private Sub SaveContact()
 
         Try
-            Dim lngConactID As Long
+            Dim lngContactID As Long
             Dim strContactOptionsSql As String
             Dim lngTest As Long
             Dim strContactSql As String
@@ -96,14 +96,14 @@ Partial Public Class frmContactAddEdit
                                                  "WHERE(ContactID = " & lngID & ")"
                     End If
 
-                    ' An UPDATE returns no row, so lngConactID is replaced by lngID before the
+                    ' An UPDATE returns no row, so lngContactID is replaced by lngID before the
                     ' options step.
-                    lngConactID = executescalarSQL(strContactSql)
+                    lngContactID = executescalarSQL(strContactSql)
                 Else
                     If cmbPaymentType.Value = Nothing Then
                         ' New rows always get ContactIsActive 1, so the checkbox only has an
                         ' effect on update. The trailing scope_identity select returns the
-                        ' ContactID created by this batch, and lngConactID receives that value.
+                        ' ContactID created by this batch, and lngContactID receives that value.
                         strContactSql = "INSERT INTO xContacts (" & _
                                                 "ContactCode, " & _
                                                 "ContactPosition, " & _
@@ -183,7 +183,7 @@ Partial Public Class frmContactAddEdit
                                                  ";select scope_identity()"
                     End If
 
-                    lngConactID = executescalarSQL(strContactSql)
+                    lngContactID = executescalarSQL(strContactSql)
                 End If
 
                 strContactSql = ""
@@ -192,7 +192,7 @@ Partial Public Class frmContactAddEdit
                 If lngID > 0 Then
                     ' After an update the contact ID is the matched lngID. After an insert it
                     ' stays the identity returned by the insert.
-                    lngConactID = lngID
+                    lngContactID = lngID
                 End If
                 ' The auto-break checkbox fills the ContactOptionsAutoLogOn column.
                 If chkAllowAutoBreak.Checked Then
@@ -250,7 +250,7 @@ Partial Public Class frmContactAddEdit
                 End If
                 ' A zero result leads to inserting the options row. Any other value leads to
                 ' updating the existing one.
-                lngTest = clsdb.ContactCheckOptionsExists(lngConactID)
+                lngTest = clsdb.ContactCheckOptionsExists(lngContactID)
                 If lngTest = 0 Then
                     ' ContactIsShowTimeSheet is written as -1 when checked and 0 otherwise, unlike
                     ' the 1 and 0 used for ContactOptionsAutoLogOn.
@@ -267,7 +267,7 @@ Partial Public Class frmContactAddEdit
                                             "ContactEntryEndSun, " & _
                                             "ContactIsShowTimeSheet" & _
                                             ") " & _
-                                                "VALUES (" & lngConactID & ", " & _
+                                                "VALUES (" & lngContactID & ", " & _
                                                 intContactOptionsAutoLogOn & ", '" & _
                                                 strMonStart & "', '" & _
                                                 strMonEnd & "', '" & _
@@ -319,11 +319,11 @@ Partial Public Class frmContactAddEdit
                 Dim strDefaultJobSQL As String = ""
                 ' The result is used as the DefaultContactJobID of the current default row, with
                 ' zero meaning there is none. lngDefJobID is used as the JobID that row holds.
-                lngDefJobTest = clsdb.ContactCheckDefaultJob(lngConactID, lngDefJobID)
+                lngDefJobTest = clsdb.ContactCheckDefaultJob(lngContactID, lngDefJobID)
                 If lngDefJobTest = 0 Then
                     ' With no existing default and no job chosen, nothing is written.
                     If Not cmbDefaultJob.Value Is Nothing Then
-                        strDefaultJobSQL = "INSERT INTO tDefaultContactJob (ContactID, JobID, DefaultContactJobIsActive, DefaultContactJobComment) VALUES (" & lngConactID & ", " & _
+                        strDefaultJobSQL = "INSERT INTO tDefaultContactJob (ContactID, JobID, DefaultContactJobIsActive, DefaultContactJobComment) VALUES (" & lngContactID & ", " & _
                                                 SqlNumber(cmbDefaultJob.Value) & ", " & _
                                                 "1, " & _
                                                 "'" & "Insert from user form" & _
@@ -339,7 +339,7 @@ Partial Public Class frmContactAddEdit
                             ' before the new row is inserted. Earlier defaults therefore stay in
                             ' the table as inactive rows.
                             nonquerySQL("UPDATE tDefaultContactJob SET DefaultContactJobIsActive = 0 WHERE (DefaultContactJobID = " & lngDefJobTest & ")")
-                            strDefaultJobSQL = "INSERT INTO tDefaultContactJob (ContactID, JobID, DefaultContactJobIsActive, DefaultContactJobComment) VALUES (" & lngConactID & ", " & _
+                            strDefaultJobSQL = "INSERT INTO tDefaultContactJob (ContactID, JobID, DefaultContactJobIsActive, DefaultContactJobComment) VALUES (" & lngContactID & ", " & _
                                                 SqlNumber(cmbDefaultJob.Value) & ", " & _
                                                 "1, " & _
                                                 "'" & "Insert from user form" & _
@@ -419,7 +419,7 @@ Partial Public Class frmContactAddEdit
         Return lngReturn
     End Function
 
-    Private Function CheckIfConactAlreadyLink() As Long
+    Private Function CheckIfContactAlreadyLink() As Long
 
     End Function
 
