@@ -1868,8 +1868,8 @@ Friend NotInheritable Class clsDbtTransactions
 
         ' Same two-step lookup and the same inclusive one-minute window as GetJobGuidID, with
         ' Guid.Empty on no match and ApplicationException on failure. There is no join to
-        ' tTransactionTypes and no
-        ' ORDER BY, so when several rows match, which one is read first is not fixed.
+        ' tTransactionTypes and no ORDER BY, so when several rows match, which one is read first is
+        ' not fixed.
         Dim strSQL As String
         Dim dtDate As DateTime
         Dim lngContactID As Long
