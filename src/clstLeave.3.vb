@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clstLeave
 #Region " ValidateOrderBy "
 
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, ORDER_BY_PATTERN, System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         Return strOrderBy

@@ -859,14 +859,9 @@ Partial Friend NotInheritable Class clstPaymentType
         ' Nothing is returned unchanged without any check.
         If strOrderBy Is Nothing Then Return strOrderBy
 
-        ' Each item must be a column name, optionally bracketed or dotted, with an optional ASC or
-        ' DESC. So "[PaymentTypeDescription] DESC, [PaymentTypeID]" passes, while text holding a
-        ' quote, semicolon, hyphen, parenthesis or a further word throws before it reaches the
-        ' statement.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", _
-                System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
+        ' CheckOrderBy takes only column names with ASC or DESC, so a quote, semicolon, hyphen,
+        ' parenthesis or a further word throws before it reaches the statement.
+        CheckOrderBy(strOrderBy)
 
         Return strOrderBy
     End Function
