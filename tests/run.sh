@@ -23,8 +23,13 @@ until grep -q "listening on TCP port" "$work/sqlserver.log"; do sleep 0.5; done
 until grep -q "WsTime on port" "$work/wstime.log"; do sleep 0.5; done
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
-timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/TorsaNo.Tests/bin/Debug/TorsaNo.Tests.dll -parallel none ${TEST_FILTER:-} -xml "$work/results.xml" | tee "$work/results.txt"
-status=${PIPESTATUS[0]}
+# A display lost to another process on the machine fails every form test: the run is then made once more.
+for attempt in 1 2; do
+    timeout 1200 xvfb-run -a -e "$work/xvfb.log" -s "-screen 0 1280x1024x24" mono "$runner" tests/TorsaNo.Tests/bin/Debug/TorsaNo.Tests.dll -parallel none ${TEST_FILTER:-} -xml "$work/results.xml" | tee "$work/results.txt"
+    status=${PIPESTATUS[0]}
+    grep -q "Could not open display" "$work/results.txt" || break
+    echo "The X display could not be opened (xvfb-run logged: $(tail -3 "$work/xvfb.log" | tr '\n' ' '))"
+done
 
 total=$(grep -o 'total="[0-9]*"' "$work/results.xml" | head -1 | grep -o '[0-9]*')
 failed=$(grep -o 'failed="[0-9]*"' "$work/results.xml" | head -1 | grep -o '[0-9]*')
