@@ -17,6 +17,11 @@ Module mdlStartUp
     ''' </summary>
     Public gdblDefaultHoursPerDay As Double = System.Configuration.ConfigurationManager.AppSettings("DefaultHoursPerDay")
     Public gStrFirstTimeRun As String = System.Configuration.ConfigurationManager.AppSettings("FirstRun")
+    ''' <summary>
+    ''' The login that the first run of the single version creates the database with; it ends up in
+    ''' the saved ConnectionString.
+    ''' </summary>
+    Public gStrSingleDBLogin As String = System.Configuration.ConfigurationManager.AppSettings("SingleDBLogin")
     Public gStringDBSetUpPass As String = DESDecryptString(System.Configuration.ConfigurationManager.AppSettings("DBSetUpPass"))
     Public gStrDatabaseName As String = "TorsaNo"
     Public gApplicationFolderName = "TorsaNo"

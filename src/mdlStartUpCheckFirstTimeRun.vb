@@ -112,7 +112,7 @@ Module mdlStartUpCheckFirstTimeRun
     Function CreateDatabaseForSingle(ByRef ErrorMessage As String) As Boolean
         Dim ReturnValue As Boolean = True
         Dim strConnectionString As String
-        strConnectionString = "Data Source=" & Environment.MachineName & "\CYROFEN;Initial Catalog=master;Persist Security Info=True;User ID=sa;Password=YOUR_SA_PASSWORD"
+        strConnectionString = "Data Source=" & Environment.MachineName & "\CYROFEN;Initial Catalog=master;Persist Security Info=True;" & gStrSingleDBLogin
         Dim strExecuteSQL As String = ""
 
         Try
@@ -168,7 +168,7 @@ Module mdlStartUpCheckFirstTimeRun
     Function CreateTablesForSingle(ByRef ErrorMessage As String, ByRef ConnectionString As String) As Boolean
         Dim ReturnValue As Boolean = True
         Dim strConnectionString As String
-        strConnectionString = "Data Source=" & Environment.MachineName & "\CYROFEN;Initial Catalog=" & gStrDatabaseName & ";Persist Security Info=True;User ID=sa;Password=YOUR_SA_PASSWORD"
+        strConnectionString = "Data Source=" & Environment.MachineName & "\CYROFEN;Initial Catalog=" & gStrDatabaseName & ";Persist Security Info=True;" & gStrSingleDBLogin
         Dim strExecuteSQL As String = ""
 
         Try
