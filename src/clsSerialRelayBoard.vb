@@ -190,7 +190,8 @@ Public Class clsSerialRelayBoard
                     byaData = GetCode(enChannel, False)
             End Select
 
-            If ConnectSerialPort() Then
+            Dim blnSent As Boolean = ConnectSerialPort()
+            If blnSent Then
                 Application.DoEvents()
                 'Writing data to the port
                 commPort.Write(byaData, 0, 1)
@@ -199,7 +200,7 @@ Public Class clsSerialRelayBoard
             End If
 
             commPort.Close()
-            Return True
+            Return blnSent
         Catch ex As Exception
             Return False
         End Try
@@ -304,7 +305,8 @@ Public Class clsSerialRelayBoard
 
                 Application.DoEvents()
 
-                strData = commPort.ReadExisting
+                ' ReadByte waits up to ReadTimeout for the board's reply, as in CheckRelayboard.
+                strData = Chr(commPort.ReadByte)
 
             End If
 

@@ -167,7 +167,7 @@ Public Class KioskEntranceTests
     End Sub
 
     <Fact>
-    Public Sub RelaysSendsOneByteThatSwitchesAChannelOrAllOnAndOff()
+    Public Sub RelaysSendsOneByteThatSwitchesAChannelOrAllOnAndOffAndFailsWithoutAPort()
         Using board As New RelayBoardLink
             Dim clsBoard As New clsSerialRelayBoard(board.strApp)
             clsBoard.Relays(clsSerialRelayBoard.Channels._3, clsSerialRelayBoard.Status._On)
@@ -179,10 +179,12 @@ Public Class KioskEntranceTests
             clsBoard.Relays(clsSerialRelayBoard.Channels._All, clsSerialRelayBoard.Status._Off)
             Assert.Equal(110, board.NextByte())
         End Using
+        ' A port that can't be opened sends nothing and says so.
+        Assert.Equal(CInt(False), New clsSerialRelayBoard("/tmp/torsano-test-no-port").Relays(clsSerialRelayBoard.Channels._1, clsSerialRelayBoard.Status._On))
     End Sub
 
     <Fact>
-    Public Sub CheckRelayboardFindsABoardThatAnswersTheCheckAndNotASilentPort()
+    Public Sub CheckRelayboardAndThePowerCheckReadTheReplyOfABoardAndNotOfASilentPort()
         Using board As New RelayBoardLink
             Dim tskAnswer As Task = Task.Run(Sub()
                                                  If board.NextByte() = 90 Then board.Answer(1)
@@ -192,6 +194,14 @@ Public Class KioskEntranceTests
         End Using
         Using silent As New RelayBoardLink
             Assert.False(New clsSerialRelayBoard(silent.strApp).CheckRelayboard())
+        End Using
+        ' The power check waits for a board that answers a moment later.
+        Using board As New RelayBoardLink
+            Dim tskAnswer As Task = Task.Run(Sub()
+                                                 If board.NextByte() = 93 Then Thread.Sleep(300) : board.Answer(120)
+                                             End Sub)
+            Assert.Equal(120, New clsSerialRelayBoard(board.strApp).CheckPowerToRelayboard())
+            tskAnswer.Wait()
         End Using
     End Sub
 
@@ -207,6 +217,9 @@ Public Class KioskEntranceTests
         Private ReadOnly m_strBoard As String = strApp.Replace("-app-", "-board-")
         Private ReadOnly m_prcSocat As Process
         Private ReadOnly m_fsBoard As FileStream
+        ' Answers go through their own stream: Mono's read-write FileStream writes back the byte it
+        ' last read before the answer.
+        Private ReadOnly m_fsAnswer As FileStream
 
         Public Sub New()
             m_prcSocat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & m_strBoard & " pty,raw,echo=0,link=" & strApp) With {.UseShellExecute = False})
@@ -215,6 +228,7 @@ Public Class KioskEntranceTests
                 Thread.Sleep(100)
             Next
             m_fsBoard = New FileStream(m_strBoard, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+            m_fsAnswer = New FileStream(m_strBoard, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
             g_strSerialPortName = strApp
             g_strSerialBaudRate = "9600"
             g_strSerialDatabit = "8"
@@ -236,14 +250,15 @@ Public Class KioskEntranceTests
         End Function
 
         Friend Sub Answer(ByVal bytReply As Byte)
-            m_fsBoard.WriteByte(bytReply)
-            m_fsBoard.Flush()
+            m_fsAnswer.WriteByte(bytReply)
+            m_fsAnswer.Flush()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             m_prcSocat.Kill()
             m_prcSocat.WaitForExit()
             m_fsBoard.Dispose()
+            m_fsAnswer.Dispose()
         End Sub
 
     End Class
