@@ -458,7 +458,7 @@ Public Class frmByDailyReport
                         ' job. dblTotalTime is only this job's minutes less the breaks recorded
                         ' inside it.
                         For j = 0 To dsData.Tables(0).Rows.Count - 1
-                            If Not dsData.Tables(0).Rows(0).Item("Job_Code") Is DBNull.Value Then
+                            If Not dsData.Tables(0).Rows(j).Item("Job_Code") Is DBNull.Value Then
                                 dtStart = dsData.Tables(0).Rows(j).Item("JobTimeSheetStart")
                                 dtEnd = dsData.Tables(0).Rows(j).Item("JobTimeSheetEnd")
                                 ' The breaks inside this job are found from clock transactions,
@@ -598,13 +598,13 @@ Public Class frmByDailyReport
                 End If
 
             Next
-            ' A failure before this line returns a DataSet with no table, so the grid and CSV get
-            ' nothing.
+            ' A failure before this line is shown and returns a DataSet with no table, so the grid
+            ' and CSV get nothing.
             dsDataSet.Tables.Add(dsTable)
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         Return dsDataSet
 
@@ -855,6 +855,7 @@ Public Class frmByDailyReport
             If ex.Message.Contains("it is being used by another process.") Then
 
             End If
+            MsgBox(ex.Message)
         Catch ex As Exception
             MsgBox(ex.ToString())
         End Try

@@ -316,7 +316,7 @@ Public Class frmByDailyViewError
                         dblBreakTotalMins = 0
 
                         For n As Integer = 0 To timeSheetTransactionsDataSet.Tables(0).Rows.Count - 1
-                            If timeSheetTransactionsDataSet.Tables(0).Rows(0).Item("Job_Code") IsNot DBNull.Value Then
+                            If timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("Job_Code") IsNot DBNull.Value Then
                                 startTime = timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("JobTimeSheetStart")
                                 endTime = timeSheetTransactionsDataSet.Tables(0).Rows(n).Item("JobTimeSheetEnd")
 

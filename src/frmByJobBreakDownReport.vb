@@ -156,10 +156,10 @@ Public Class frmByJobBreakDownReport
             ' Job numbers are matched by suffix, so LIKE '%CS' keeps numbers ending in CS. GROUP
             ' BY makes each job with at least one timesheet in range appear once. Jobs with no
             ' timesheet in range are left out.
-            Dim Sql As String = "SELECT tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete " & _
+            Dim Sql As String = "SELECT tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete, tJobs.JobCompeteDate " & _
                                 "FROM tJobTimeSheet INNER JOIN tJobs ON tJobTimeSheet.JobID = tJobs.JobID " & _
                                 "WHERE (tJobTimeSheet.JobTimeSheetStart BETWEEN CONVERT(DATETIME, '" & Format(dtFrom.Value, "yyyy-MM-dd") & " 00:00:00', 102) AND CONVERT(DATETIME, '" & Format(dtTo.Value, "yyyy-MM-dd") & " 23:59:59', 102)) " & _
-                                "GROUP BY tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete " & _
+                                "GROUP BY tJobs.JobID, tJobs.JobNumber, tJobs.JobDescription, tJobs.JobIsComplete, tJobs.JobCompeteDate " & _
                                 "HAVING (tJobs.JobNumber LIKE '%" & strCarbon & "') ORDER BY tJobs.JobNumber"
 
             dsJob = returnSQLDataset(Sql, "Job", "")
@@ -197,7 +197,7 @@ Public Class frmByJobBreakDownReport
             UcGridNavigation921.MyGrid = dg
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
@@ -418,6 +418,7 @@ Public Class frmByJobBreakDownReport
         Catch exIO As System.IO.IOException
             If exIO.Message.Contains("it is being used by another process.") Then
             End If
+            MsgBox(exIO.Message)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

@@ -356,10 +356,8 @@ Public Class frmByJobsReport
             UltraGridExcelExporter1.Export(Me.dg, FilePath)
 
         Catch ioEx As System.IO.IOException
-            ' A file-in-use IOException ends here without a message. Other errors reach a message
-            ' box.
+            ' Every IOException, a file open in another program among them, reaches a message box.
             If ioEx.Message.Contains("it is being used by another process.") = True Then
-                Return
             End If
             MsgBox(ioEx.ToString())
         Catch ex As System.Exception

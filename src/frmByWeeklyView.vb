@@ -244,10 +244,10 @@ Public Class frmByWeeklyView
 
         'created dis day start and end times
         dtDsStart = dtDate.Value
-        dtNewDate = dtDsStart.AddDays(6)
+        dtNewDate = dtDsStart.AddDays(7)
         ' The week window runs from the selected date at the day start time plus one second, up to
-        ' six days later at the day start time. For example, with a 06:00:00 day start and the 3rd
-        ' selected, the window is the 3rd at 06:00:01 to the 9th at 06:00:00.
+        ' seven days later at the day start time. For example, with a 06:00:00 day start and the 3rd
+        ' selected, the window is the 3rd at 06:00:01 to the 10th at 06:00:00.
         dtDsEnd = Format(dtNewDate, "yyyy-MM-dd") & " " & oAttSystem.ConfigurationGetDayStartTime()
         dtNewDate = Format(dtDate.Value, "yyyy-MM-dd") & " " & Format(dtDsEnd.AddSeconds(1), "HH:mm:ss")
         dtLAstDayStart = dtNewDate
@@ -300,100 +300,101 @@ Public Class frmByWeeklyView
                     StartDate = Format(dtDate.Value, "dd/MM/yyyy")
                     EndDate = Format(TimeSheetDS.Tables(0).Rows(x).Item("Start"), "dd/MM/yyyy")
 
-                    ' Offsets 0 to 6 fill day1 to day7. Any other offset matches no case and its
-                    ' values are left out of every total.
+                    ' Offsets 0 to 6 add to day1 to day7, so two shifts on one day are both
+                    ' counted. Any other offset matches no case and its values are left out of
+                    ' every total.
                     Select Case DateDiff(DateInterval.Day, StartDate, EndDate)
 
                         Case 0
-                            decDay1 = TimeSheetDS.Tables(0).Rows(x).Item("Normal")
-                            decDaily1Half = TimeSheetDS.Tables(0).Rows(x).Item("Half")
-                            decDaily2Times = TimeSheetDS.Tables(0).Rows(x).Item("Two")
-                            decBreak1 = TimeSheetDS.Tables(0).Rows(x).Item("Break")
-                            decOther1 = TimeSheetDS.Tables(0).Rows(x).Item("Other")
+                            decDay1 += TimeSheetDS.Tables(0).Rows(x).Item("Normal")
+                            decDaily1Half += TimeSheetDS.Tables(0).Rows(x).Item("Half")
+                            decDaily2Times += TimeSheetDS.Tables(0).Rows(x).Item("Two")
+                            decBreak1 += TimeSheetDS.Tables(0).Rows(x).Item("Break")
+                            decOther1 += TimeSheetDS.Tables(0).Rows(x).Item("Other")
                             ' OT can be NULL in tTimeSheet and is then counted as 0. Normal, Half,
                             ' Two, Break and Other are converted without a DBNull check.
                             If IsDBNull(TimeSheetDS.Tables(0).Rows(x).Item("OT")) Then
-                                decOT1 = 0
+                                decOT1 += 0
                             Else
-                                decOT1 = TimeSheetDS.Tables(0).Rows(x).Item("OT")
+                                decOT1 += TimeSheetDS.Tables(0).Rows(x).Item("OT")
                             End If
 
 
                         Case 1
-                            decDay2 = TimeSheetDS.Tables(0).Rows(x).Item("Normal")
-                            dec1Half2 = TimeSheetDS.Tables(0).Rows(x).Item("Half")
-                            dec2Times2 = TimeSheetDS.Tables(0).Rows(x).Item("Two")
-                            decBreak2 = TimeSheetDS.Tables(0).Rows(x).Item("Break")
-                            decOther2 = TimeSheetDS.Tables(0).Rows(x).Item("Other")
+                            decDay2 += TimeSheetDS.Tables(0).Rows(x).Item("Normal")
+                            dec1Half2 += TimeSheetDS.Tables(0).Rows(x).Item("Half")
+                            dec2Times2 += TimeSheetDS.Tables(0).Rows(x).Item("Two")
+                            decBreak2 += TimeSheetDS.Tables(0).Rows(x).Item("Break")
+                            decOther2 += TimeSheetDS.Tables(0).Rows(x).Item("Other")
                             If IsDBNull(TimeSheetDS.Tables(0).Rows(x).Item("OT")) Then
-                                decOT2 = 0
+                                decOT2 += 0
                             Else
-                                decOT2 = TimeSheetDS.Tables(0).Rows(x).Item("OT")
+                                decOT2 += TimeSheetDS.Tables(0).Rows(x).Item("OT")
                             End If
 
                         Case 2
-                            decDay3 = TimeSheetDS.Tables(0).Rows(x).Item("Normal")
-                            dec1Half3 = TimeSheetDS.Tables(0).Rows(x).Item("Half")
-                            dec2Times3 = TimeSheetDS.Tables(0).Rows(x).Item("Two")
-                            decBreak3 = TimeSheetDS.Tables(0).Rows(x).Item("Break")
-                            decOther3 = TimeSheetDS.Tables(0).Rows(x).Item("Other")
+                            decDay3 += TimeSheetDS.Tables(0).Rows(x).Item("Normal")
+                            dec1Half3 += TimeSheetDS.Tables(0).Rows(x).Item("Half")
+                            dec2Times3 += TimeSheetDS.Tables(0).Rows(x).Item("Two")
+                            decBreak3 += TimeSheetDS.Tables(0).Rows(x).Item("Break")
+                            decOther3 += TimeSheetDS.Tables(0).Rows(x).Item("Other")
 
                             If IsDBNull(TimeSheetDS.Tables(0).Rows(x).Item("OT")) Then
-                                decOT3 = 0
+                                decOT3 += 0
                             Else
-                                decOT3 = TimeSheetDS.Tables(0).Rows(x).Item("OT")
+                                decOT3 += TimeSheetDS.Tables(0).Rows(x).Item("OT")
                             End If
 
                         Case 3
-                            decDay4 = TimeSheetDS.Tables(0).Rows(x).Item("Normal")
-                            dec1Half4 = TimeSheetDS.Tables(0).Rows(x).Item("Half")
-                            dec2Times4 = TimeSheetDS.Tables(0).Rows(x).Item("Two")
-                            decBreak4 = TimeSheetDS.Tables(0).Rows(x).Item("Break")
-                            decOther4 = TimeSheetDS.Tables(0).Rows(x).Item("Other")
+                            decDay4 += TimeSheetDS.Tables(0).Rows(x).Item("Normal")
+                            dec1Half4 += TimeSheetDS.Tables(0).Rows(x).Item("Half")
+                            dec2Times4 += TimeSheetDS.Tables(0).Rows(x).Item("Two")
+                            decBreak4 += TimeSheetDS.Tables(0).Rows(x).Item("Break")
+                            decOther4 += TimeSheetDS.Tables(0).Rows(x).Item("Other")
 
                             If IsDBNull(TimeSheetDS.Tables(0).Rows(x).Item("OT")) Then
-                                decOT4 = 0
+                                decOT4 += 0
                             Else
-                                decOT4 = TimeSheetDS.Tables(0).Rows(x).Item("OT")
+                                decOT4 += TimeSheetDS.Tables(0).Rows(x).Item("OT")
                             End If
 
                         Case 4
-                            decDay5 = TimeSheetDS.Tables(0).Rows(x).Item("Normal")
-                            dec1Half5 = TimeSheetDS.Tables(0).Rows(x).Item("Half")
-                            dec2Times5 = TimeSheetDS.Tables(0).Rows(x).Item("Two")
-                            decBreak5 = TimeSheetDS.Tables(0).Rows(x).Item("Break")
-                            decOther5 = TimeSheetDS.Tables(0).Rows(x).Item("Other")
+                            decDay5 += TimeSheetDS.Tables(0).Rows(x).Item("Normal")
+                            dec1Half5 += TimeSheetDS.Tables(0).Rows(x).Item("Half")
+                            dec2Times5 += TimeSheetDS.Tables(0).Rows(x).Item("Two")
+                            decBreak5 += TimeSheetDS.Tables(0).Rows(x).Item("Break")
+                            decOther5 += TimeSheetDS.Tables(0).Rows(x).Item("Other")
 
                             If IsDBNull(TimeSheetDS.Tables(0).Rows(x).Item("OT")) Then
-                                decOT5 = 0
+                                decOT5 += 0
                             Else
-                                decOT5 = TimeSheetDS.Tables(0).Rows(x).Item("OT")
+                                decOT5 += TimeSheetDS.Tables(0).Rows(x).Item("OT")
                             End If
 
                         Case 5
-                            decDay6 = TimeSheetDS.Tables(0).Rows(x).Item("Normal")
-                            dec1Half6 = TimeSheetDS.Tables(0).Rows(x).Item("Half")
-                            dec2Times6 = TimeSheetDS.Tables(0).Rows(x).Item("Two")
-                            decBreak6 = TimeSheetDS.Tables(0).Rows(x).Item("Break")
-                            decOther6 = TimeSheetDS.Tables(0).Rows(x).Item("Other")
+                            decDay6 += TimeSheetDS.Tables(0).Rows(x).Item("Normal")
+                            dec1Half6 += TimeSheetDS.Tables(0).Rows(x).Item("Half")
+                            dec2Times6 += TimeSheetDS.Tables(0).Rows(x).Item("Two")
+                            decBreak6 += TimeSheetDS.Tables(0).Rows(x).Item("Break")
+                            decOther6 += TimeSheetDS.Tables(0).Rows(x).Item("Other")
 
                             If IsDBNull(TimeSheetDS.Tables(0).Rows(x).Item("OT")) Then
-                                decOT6 = 0
+                                decOT6 += 0
                             Else
-                                decOT6 = TimeSheetDS.Tables(0).Rows(x).Item("OT")
+                                decOT6 += TimeSheetDS.Tables(0).Rows(x).Item("OT")
                             End If
 
                         Case 6
-                            decDay7 = TimeSheetDS.Tables(0).Rows(x).Item("Normal")
-                            dec1Half7 = TimeSheetDS.Tables(0).Rows(x).Item("Half")
-                            dec2Times7 = TimeSheetDS.Tables(0).Rows(x).Item("Two")
-                            decBreak7 = TimeSheetDS.Tables(0).Rows(x).Item("Break")
-                            decOther7 = TimeSheetDS.Tables(0).Rows(x).Item("Other")
+                            decDay7 += TimeSheetDS.Tables(0).Rows(x).Item("Normal")
+                            dec1Half7 += TimeSheetDS.Tables(0).Rows(x).Item("Half")
+                            dec2Times7 += TimeSheetDS.Tables(0).Rows(x).Item("Two")
+                            decBreak7 += TimeSheetDS.Tables(0).Rows(x).Item("Break")
+                            decOther7 += TimeSheetDS.Tables(0).Rows(x).Item("Other")
 
                             If IsDBNull(TimeSheetDS.Tables(0).Rows(x).Item("OT")) Then
-                                decOT7 = 0
+                                decOT7 += 0
                             Else
-                                decOT7 = TimeSheetDS.Tables(0).Rows(x).Item("OT")
+                                decOT7 += TimeSheetDS.Tables(0).Rows(x).Item("OT")
                             End If
 
                     End Select
@@ -899,6 +900,7 @@ Public Class frmByWeeklyView
             If (iox.Message.Contains("it is being used by another process.")) Then
 
             End If
+            MsgBox(iox.Message)
         Catch ex As Exception
             MsgBox(ex.ToString)
 

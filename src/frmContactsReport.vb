@@ -484,11 +484,10 @@ Public Class frmContactsReport
             ' Export all the rows within the Grid.
             UltraGridExcelExporter1.Export(Me.dg, destination)
         Catch excIOException As IO.IOException
-            ' The check is on the message text. All IOExceptions end here without a prompt,
-            ' whether they match or not; only other exceptions are shown to the user.
+            ' Every IOException, a file open in another program among them, is shown to the user.
             If excIOException.Message.Contains("it is being used by another process.") Then
-                Exit Sub
             End If
+            MsgBox(excIOException.Message)
         Catch exc As Exception
             MsgBox(exc.ToString)
         End Try

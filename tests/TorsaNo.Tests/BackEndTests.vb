@@ -113,7 +113,7 @@ Public Class BackEndTests
     End Sub
 
     <Fact>
-    Public Sub WeeklyViewTotalsEachContactsWeekAndHidesSendToFromAUser()
+    Public Sub WeeklyViewTotalsEachContactsWeekAndHidesSendToFromAUserAndShowsAFailedExport()
         gPermission = "User"
         Try
             Using frm As frmByWeeklyView = Shown(New frmByWeeklyView())
@@ -123,6 +123,25 @@ Public Class BackEndTests
                 Dim rowBob = frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Single(Function(r) Cell(r, "Code") = "1002")
                 ' Thursday has no End Shift; Saturday is all 1.5 and 2 times.
                 Assert.Equal(New String() {"8:00", "8:00", "8:00", "0:00", "8:00", "0:00", "0:00", "3:00", "2:00"}, New String() {"day1", "day2", "day3", "day4", "day5", "day6", "day7", "1 half", "2 times"}.Select(Function(c) Cell(rowBob, c)).ToArray())
+
+                ' With days starting at 06:00, Tuesday holds the time sheets of two working days,
+                ' and both count; the seventh day runs to the next day start.
+                nonquerySQL("UPDATE tConfiguration SET ConfigurationValue = '06:00:00' WHERE (ConfigurationKey = 'DayStart')")
+                Try
+                    Dim dtWeek As New Date(2026, 11, 16)
+                    Dim objTwoDaysCode As Object = Row("SELECT ContactCode FROM xContacts WHERE (ContactID = " & ClockedContact(dtWeek.AddDays(1), 0, acAction.Start_Shift, "01:00", acAction.End_Shift, "05:00", acAction.Start_Shift, "08:00", acAction.End_Shift, "12:00") & ")")(0)
+                    Dim objSundayCode As Object = Row("SELECT ContactCode FROM xContacts WHERE (ContactID = " & ClockedContact(dtWeek.AddDays(6), 0, acAction.Start_Shift, "08:00", acAction.End_Shift, "12:00") & ")")(0)
+                    frm.dtDate.Value = dtWeek
+                    frm.btnSearch.PerformClick()
+                    Assert.Equal("8:00", Cell(frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Single(Function(r) Cell(r, "Code") = CStr(objTwoDaysCode)), "day2"))
+                    Assert.Equal("4:00", Cell(frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Single(Function(r) Cell(r, "Code") = CStr(objSundayCode)), "day7"))
+                Finally
+                    nonquerySQL("UPDATE tConfiguration SET ConfigurationValue = '00:00:00' WHERE (ConfigurationKey = 'DayStart')")
+                End Try
+
+                ' An export that can't be written says so.
+                Dim lstMessages As List(Of String) = Messages(Sub() GetType(frmByWeeklyView).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {"/tmp/torsano-test-no-folder/weekly.xls"}))
+                Assert.Contains("torsano-test-no-folder", Assert.Single(lstMessages))
             End Using
         Finally
             gPermission = ""
@@ -171,17 +190,18 @@ Public Class BackEndTests
                 frm.btnSearch.PerformClick()
                 Assert.Equal(New String() {"4001CS 28.75 ", "4003CS 32.00 11/12/2026"}, frm.dg.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Select(Function(r) Cell(r, "Number") & " " & Cell(r, "JobTotal") & " " & Cell(r, "Complete Date")).ToArray())
             End Using
+            Using frm As frmByJobBreakDownReport = Shown(New frmByJobBreakDownReport())
+                frm.dtFrom.Value = m_dtMonday
+                frm.dtTo.Value = m_dtMonday.AddDays(6)
+                Assert.Empty(Messages(Sub() frm.btnSearch.PerformClick()))
+                ' Band 1, the people's time on the job in minutes: Ann's five mornings less a 15 minute break.
+                Dim drJob As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("Number").ToString = "4001CS")
+                Assert.Equal(New String() {"Lee 285", "Lee 285", "Lee 285", "Lee 285", "Lee 285", "Smith 300"}, drJob.GetChildRows("View").Select(Function(r) r("ContactLastName") & " " & CDec(r("JobTimeSheetTotal")).ToString("0")).ToArray())
+                Assert.Equal("11/12/2026", CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("Number").ToString = "4003CS")("Complete Date"))
+            End Using
         Finally
             nonquerySQL("UPDATE tJobs SET JobIsComplete = 0, JobCompeteDate = NULL WHERE (JobNumber = N'4003CS')")
         End Try
-        Using frm As frmByJobBreakDownReport = Shown(New frmByJobBreakDownReport())
-            frm.dtFrom.Value = m_dtMonday
-            frm.dtTo.Value = m_dtMonday.AddDays(6)
-            frm.btnSearch.PerformClick()
-            ' Band 1, the people's time on the job in minutes: Ann's five mornings less a 15 minute break.
-            Dim drJob As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("Number").ToString = "4001CS")
-            Assert.Equal(New String() {"Lee 285", "Lee 285", "Lee 285", "Lee 285", "Lee 285", "Smith 300"}, drJob.GetChildRows("View").Select(Function(r) r("ContactLastName") & " " & CDec(r("JobTimeSheetTotal")).ToString("0")).ToArray())
-        End Using
     End Sub
 
     <Fact>
@@ -197,13 +217,16 @@ Public Class BackEndTests
     End Sub
 
     <Fact>
-    Public Sub ContactsReportShowsTheCompanysContactsRegisteredOrNot()
+    Public Sub ContactsReportShowsTheCompanysContactsRegisteredOrNotAndAFailedExport()
         Dim lngContactID As Long = executescalarSQL("SELECT ContactID FROM xContacts WHERE (ContactCode = N'1003')")
         nonquerySQL("IF NOT EXISTS (SELECT * FROM PERSON WHERE PERSONID = N'" & lngContactID & "') INSERT INTO PERSON (PERSONID, REGISTRATIONNO, STATUS) VALUES (N'" & lngContactID & "', " & lngContactID & ", N'Active')")
         Using frm As frmContactsReport = Shown(New frmContactsReport())
             ' Band 1, the contacts under their company.
             Dim drCompany As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("CompanyCode").ToString = "SAMPLE")
             Assert.Equal(New String() {"1001 Not Registered", "1002 Not Registered", "1003 Registered"}, drCompany.GetChildRows(drCompany.Table.ChildRelations(0)).Select(Function(r) r("ContactCode") & " " & r("PERSONID")).OrderBy(Function(x) x).ToArray())
+            ' An export that can't be written says so.
+            Dim lstMessages As List(Of String) = Messages(Sub() GetType(frmContactsReport).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {"/tmp/torsano-test-no-folder/contacts.xls"}))
+            Assert.Contains("torsano-test-no-folder", Assert.Single(lstMessages))
         End Using
     End Sub
 
