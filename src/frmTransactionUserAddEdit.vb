@@ -78,6 +78,7 @@ Public Class frmTransactionUserAddEdit
             ' changed.
             dtDate.Value = If(gDate = Nothing, Now, gDate)
             dtDate.Enabled = False
+            gJobID = 0
             dtTime.Value = Now
         End If
 
@@ -414,13 +415,18 @@ Public Class frmTransactionUserAddEdit
                         Dim intEndID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.End_Break, 0)
 
                     Case "Job"
+                        If gJobID = 0 Then
+                            MessageBox.Show("You have not select a job. Please select a job", "Data Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Exit Sub
+                        End If
                         EndTypeID = oAttenSystem.TransactionTypeGetID("Start Job")
                         SQLTime = cmbHours.Value & ":" & cmbMinutes.Value
                         StartTransactionDate = Format(dtDate.Value, "dd/MM/yyyy") & " " & Format(CDate(SQLTime), "HH:mm:ss")
 
                         Dim intID As Guid = SaveTransactionRecord(gContactID, (StartTransactionDate), acAction.Start_Job, 0)
                         ' Both the start record and the end record are linked to the same gJobID.
-                        ' gJobID is set through btnSelect or read back in PopulateForm.
+                        ' gJobID is set through btnSelect or read back in PopulateForm; a new
+                        ' record starts with none.
                         Call SaveJobTransactionLink(gJobID, intID, StartTransactionDate)
 
                         TypeID = oAttenSystem.TransactionTypeGetID("End Job")
@@ -456,6 +462,9 @@ Public Class frmTransactionUserAddEdit
         gKeyBoardResult = ""
         Dim KeyBoard As New frmNumericKeyBoard("Enter Contact Code")
         KeyBoard.ShowDialog()
+        ' A keypad closed with nothing entered changes no time, as the job list's empty result
+        ' keeps the job.
+        If String.IsNullOrEmpty(gKeyBoardResult) Then Exit Sub
 
         ' The keypad result goes to the time combo that last got focus. The flags are used because
         ' clicking the keypad button takes focus away from that combo. If no flag is set, the

@@ -249,7 +249,7 @@ Public Class EditingTests
     End Sub
 
     <Fact>
-    Public Sub AClockingIsEditedThroughItsGuid()
+    Public Sub AClockingIsEditedThroughItsGuidAndANewJobClockingNeedsItsJob()
         Dim lngContactID As Long = NewContact("")
         gTransactionID = SaveTransactionRecord(lngContactID, Today.AddHours(8), acAction.Start_Shift, 0)
         Using frm As New frmTransactionUserAddEdit
@@ -260,6 +260,20 @@ Public Class EditingTests
         End Using
         Assert.Equal(Today.AddHours(9), Row("SELECT TransactionDateTime FROM tTransactions WHERE (ContactID = " & lngContactID & ")")(0))
         gTransactionID = Guid.Empty
+
+        ' A new job clocking needs the job chosen in this dialog, whatever an earlier one left, and
+        ' the keypad closed with nothing entered leaves the time as it was.
+        gJobID = NewJob("A1", True, False)
+        Using frm As New frmTransactionUserAddEdit
+            frm.Show()
+            frm.cmbEmployer.Value = lngContactID
+            frm.cmbAction.Value = "Job"
+            Assert.Contains("You have not select a job. Please select a job", Messages(Sub() frm.btnSave.PerformClick()))
+            frm.cmbHours.Focus()
+            Messages(Sub() frm.btnKeyboard.PerformClick())
+            Assert.Equal("08", frm.cmbHours.Value)
+        End Using
+        Assert.Equal(1L, executescalarSQL("SELECT COUNT(*) FROM tTransactions WHERE (ContactID = " & lngContactID & ")"))
     End Sub
 
     <Fact>
