@@ -59,6 +59,13 @@ Public Class BackEndTests
         Return lngContactID
     End Function
 
+    ''' <summary>
+    ''' The messages the screen's Excel export shows when it writes the file strFile.
+    ''' </summary>
+    Private Shared Function ExportMessages(ByVal frm As Form, ByVal strFile As String) As List(Of String)
+        Return Messages(Sub() frm.GetType().GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {strFile}))
+    End Function
+
     Private Shared Function JobID(ByVal strJobNumber As String) As Long
         Return executescalarSQL("SELECT JobID FROM tJobs WHERE (JobNumber = N'" & strJobNumber & "')")
     End Function
@@ -140,8 +147,7 @@ Public Class BackEndTests
                 End Try
 
                 ' An export that can't be written says so.
-                Dim lstMessages As List(Of String) = Messages(Sub() GetType(frmByWeeklyView).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {"/tmp/torsano-test-no-folder/weekly.xls"}))
-                Assert.Contains("torsano-test-no-folder", Assert.Single(lstMessages))
+                Assert.Contains("torsano-test-no-folder", Assert.Single(ExportMessages(frm, "/tmp/torsano-test-no-folder/weekly.xls")))
             End Using
         Finally
             gPermission = ""
@@ -225,8 +231,7 @@ Public Class BackEndTests
             Dim drCompany As DataRow = CType(frm.dg.DataSource, DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) r("CompanyCode").ToString = "SAMPLE")
             Assert.Equal(New String() {"1001 Not Registered", "1002 Not Registered", "1003 Registered"}, drCompany.GetChildRows(drCompany.Table.ChildRelations(0)).Select(Function(r) r("ContactCode") & " " & r("PERSONID")).OrderBy(Function(x) x).ToArray())
             ' An export that can't be written says so.
-            Dim lstMessages As List(Of String) = Messages(Sub() GetType(frmContactsReport).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {"/tmp/torsano-test-no-folder/contacts.xls"}))
-            Assert.Contains("torsano-test-no-folder", Assert.Single(lstMessages))
+            Assert.Contains("torsano-test-no-folder", Assert.Single(ExportMessages(frm, "/tmp/torsano-test-no-folder/contacts.xls")))
         End Using
     End Sub
 
